@@ -21,7 +21,9 @@ internal sealed partial class _IBarcodeCtrlEvents_EventProvider : _IBarcodeCtrlE
         m_ConnectionPointContainer = ((IConnectionPointContainer)RCWObj);
     }
 
-    public void add_Error(_IBarcodeCtrlEvents_ErrorEventHandler Delegate)
+    public event _IBarcodeCtrlEvents_ErrorEventHandler Error
+    {
+    add
     {
         // Locking on this serializes subscription changes with removals and the lazy Init.
         Monitor.Enter(this);
@@ -33,7 +35,7 @@ internal sealed partial class _IBarcodeCtrlEvents_EventProvider : _IBarcodeCtrlE
             // Advise returns the cookie that Unadvise later needs to detach this sink.
             m_ConnectionPoint.Advise((Object)item, out cookieVal);
             item.m_dwCookie = cookieVal;
-            item.m_ErrorDelegate = Delegate;
+            item.m_ErrorDelegate = value;
             m_aEventSinkHelpers.Add((Object)item);
         }
         finally
@@ -42,7 +44,7 @@ internal sealed partial class _IBarcodeCtrlEvents_EventProvider : _IBarcodeCtrlE
         }
     }
 
-    public void remove_Error(_IBarcodeCtrlEvents_ErrorEventHandler Delegate)
+    remove
     {
         Monitor.Enter(this);
         try
@@ -52,7 +54,7 @@ internal sealed partial class _IBarcodeCtrlEvents_EventProvider : _IBarcodeCtrlE
             for (int index = 0; index < m_aEventSinkHelpers.Count; index++)
             {
                 _IBarcodeCtrlEvents_SinkHelper item = (_IBarcodeCtrlEvents_SinkHelper)m_aEventSinkHelpers[index];
-                if (item.m_ErrorDelegate != null && item.m_ErrorDelegate.Equals(Delegate))
+                if (item.m_ErrorDelegate != null && item.m_ErrorDelegate.Equals(value))
                 {
                     // Only the first sink whose delegate equals the argument is removed, so a
                     // handler added twice needs two removals.
@@ -75,6 +77,7 @@ internal sealed partial class _IBarcodeCtrlEvents_EventProvider : _IBarcodeCtrlE
             Monitor.Exit(this);
         }
     }
+    }
 
     private void Init()
     {
@@ -87,7 +90,28 @@ internal sealed partial class _IBarcodeCtrlEvents_EventProvider : _IBarcodeCtrlE
 
     public void Dispose()
     {
-        this.Finalize();
+        ReleaseSinks();
         GC.SuppressFinalize(this);
+    }
+
+    ~_IBarcodeCtrlEvents_EventProvider() => ReleaseSinks();
+
+    // What the finalizer and Dispose share: every sink is unadvised and the connection point let go.
+    private void ReleaseSinks()
+    {
+        Monitor.Enter(this);
+        try
+        {
+            if (m_ConnectionPoint == null) return;
+            foreach (_IBarcodeCtrlEvents_SinkHelper item in m_aEventSinkHelpers) m_ConnectionPoint.Unadvise(item.m_dwCookie);
+            Marshal.ReleaseComObject(m_ConnectionPoint);
+            m_ConnectionPoint = null;
+            m_aEventSinkHelpers = null;
+        }
+        catch (Exception) { }
+        finally
+        {
+            Monitor.Exit(this);
+        }
     }
 }

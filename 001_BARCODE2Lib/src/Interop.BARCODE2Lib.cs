@@ -592,6 +592,28 @@ namespace BARCODE2Lib
         public virtual extern tagSIZE get_GetSize(
             [In]
             int nMapMode);
+        public virtual extern event _IBarcodeCtrlEvents_ErrorEventHandler Error;
+    }
+
+    /// <summary>
+    /// The coclass interface: `new BarcodeCtrl()` makes a BarcodeCtrlClass.
+    /// </summary>
+    [ComImport()]
+    [Guid("0D6A5860-53C8-444D-A1A2-9C6DC1147211")]
+    [CoClass(typeof(BarcodeCtrlClass))]
+    public interface BarcodeCtrl : IBarcodeCtrl, _IBarcodeCtrlEvents_Event
+    {
+    }
+
+    /// <summary>
+    /// The events of _IBarcodeCtrlEvents as .NET events, served by _IBarcodeCtrlEvents_EventProvider.
+    /// </summary>
+    [ComVisible(false)]
+    [ComEventInterface(typeof(_IBarcodeCtrlEvents), typeof(_IBarcodeCtrlEvents_EventProvider))]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    public interface _IBarcodeCtrlEvents_Event
+    {
+        event _IBarcodeCtrlEvents_ErrorEventHandler Error;
     }
 
     /// <summary>
@@ -794,6 +816,21 @@ namespace BARCODE2Lib
     {
         pdfDefault = 0,
         pdfEasy = 1,
+    }
+}
+
+namespace stdole
+{
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// The one OLE Automation interface of stdole that this library uses (no stdole here).
+    /// </summary>
+    [ComImport()]
+    [Guid("BEF6E003-A874-101A-8BBA-00AA00300CAB")]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface IFontDisp
+    {
     }
 }
 

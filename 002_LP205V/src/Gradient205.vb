@@ -16,6 +16,11 @@ Module Gradient205
         Public VHflag As Integer
         Public Gmm As Boolean
 
+        ' VH の値 (GetVHflag): 0 = 横
+        Public Enum Direc
+            Right_90 = 0
+        End Enum
+
         Public Sub New(ByVal OleC1 As Integer, ByVal OleC2 As Integer, Optional ByVal VH As Integer = 1, Optional ByVal aGmm As Boolean = True)
             ColorBegin = OleC1
             ColorEnd = OleC2
@@ -28,6 +33,16 @@ Module Gradient205
     ''' GridNm indexes the first dimension, so it must stay within 0 to GridQ - 1. The second index
     ''' is 0 for column header, 1 for row header and 2 for selection.
     ''' </summary>
+    ' VH の値 (GetVHflag): 2 = 斜め45度
+    Public Enum E_GradDirect
+        直線45 = 2
+    End Enum
+
+    ' SetGradientGrid の ColHdFlag/RowHdFlag: 縦グラデーション、見出し1列
+    Public Enum GradDirection
+        Vertical2 = 1
+    End Enum
+
     Private Const GridQ As Integer = 3
     Private Const GridItemQ As Integer = 3
     Public GradColorOfst1 As Integer = 1513239

@@ -14,6 +14,8 @@ Imports System.ServiceProcess
 Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 	
+	Private SelFlagSave As Integer
+
 	Public Sub FormSet(ByRef flag As Integer)
 		
 		Dim LabelTop As Integer

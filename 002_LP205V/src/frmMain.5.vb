@@ -11,8 +11,6 @@ Partial Friend Class frmMain
     ''' Size of a new field frame at ratio 1. Callers scale it by LabelRatio, giving 106 by 54 at
     ''' ratio 2.
     ''' </summary>
-    Const NewFrameX As Single = 53
-    Const NewFrameY As Single = 27
 
 
     Public Sub LabelScaleOn(ByRef Hf As Short, ByRef Vf As Short)

@@ -531,7 +531,7 @@ ErrorExit:
 		Select Case KeyCode
 			' 27 is Esc, routed to the cancel button. 116 is F5 and is swallowed.
 			Case 27
-                Call cmdSel_Click(cmdSel.Item(WorkSelCancel), New System.EventArgs())
+                Call cmdSel_Click(cmdSel(WorkSelCancel), New System.EventArgs())
 				e.Handled = True
 			Case 116
 				e.Handled = True

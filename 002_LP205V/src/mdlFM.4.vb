@@ -86,7 +86,7 @@ Error_Renamed:
 		WkPRSN = PRSN
 	End Sub
 
-	Public Sub UndoFM(ByVal flag As Short)
+	Public Sub UndoFM(Optional ByVal flag As Short = 0)
 		Dim i As Short
 		Select Case flag
 			Case 1

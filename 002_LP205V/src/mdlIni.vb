@@ -741,12 +741,11 @@ Module mdlIni
     '   更新 : 
     '************************************************
     Private Function ConvCX(ByRef nm As Short, ByRef flag As Short) As Short
-        ' With FixedCols = 1, column and item numbers are equal. With FixedCols = 2, column 3 is
-        ' item 2, and XYtoCR maps item 2 back to column 3.
+        ' CRtoXY turns a grid column into an item number, XYtoCR an item number into a column.
         If flag = mdlIni.CRtoXY Then
-            ConvCX = nm - frmINI.Controls("fxgMx").FixedCols + 1
+            ConvCX = frmINI.Dgrid.GetDataX(nm)
         Else
-            ConvCX = nm + frmINI.Controls("fxgMx").FixedCols - 1
+            ConvCX = frmINI.Dgrid.GetColNm(nm)
         End If
     End Function
     '
@@ -756,11 +755,11 @@ Module mdlIni
     '   更新 : 
     '************************************************
     Private Function ConvRY(ByRef nm As Short, ByRef flag As Short) As Short
-        ' Same mapping as ConvCX, using the grid's fixed rows.
+        ' Same mapping as ConvCX, for rows and data numbers.
         If flag = mdlIni.CRtoXY Then
-            ConvRY = nm - frmINI.Controls("fxgMx").FixedRows + 1
+            ConvRY = frmINI.Dgrid.GetDataY(nm)
         Else
-            ConvRY = nm + frmINI.Controls("fxgMx").FixedRows - 1
+            ConvRY = frmINI.Dgrid.GetRowNm(nm)
         End If
     End Function
     '
@@ -1066,18 +1065,17 @@ Start:
             rtn = msg & "(" & Prm & ")|" & Prm & "|すべてのファイル(*.*)|*.*"
         End If
         '
-        f.Controls("cdlFILE").Filter = rtn
-        ' With CancelError True, Cancel raises an error. The handler sets Fx and Resume Next
-        ' continues after ShowOpen, so the Fx test below sees it. Any other run-time error in this
-        ' function takes the same path.
-        f.Controls("cdlFILE").CancelError = True 'Falseで実行するとエラーは発生しない
+        Dim cdlFILE As New OpenFileDialog
+        cdlFILE.Filter = rtn
+        ' Cancel sets Fx, as does any run-time error in this function (the handler sets Fx and
+        ' Resume Next continues), so the Fx test below sees it.
         '
-        f.Controls("cdlFILE").DialogTitle = msg & "の名称を入力してください。"
-        Call f.Controls("cdlFILE").ShowOpen()
+        cdlFILE.Title = msg & "の名称を入力してください。"
+        If cdlFILE.ShowDialog(f) <> DialogResult.OK Then Fx = True
         '
         If (Fx = True) Then
         Else
-            file = CStr(f.Controls("cdlFILE").FileName)
+            file = CStr(cdlFILE.FileName)
             '
             'ファイルの存在チェック
             If (Dir(file) = "") Then

@@ -2028,13 +2028,22 @@ RSVWRITEERR:
         Return -1
     End Function
 
-    Private Sub GetWinSize(ByRef TitleHt As Integer, ByRef MenuHt As Integer, ByRef FrameWd As Integer)
+    Public Sub GetWinSize(ByRef TitleHt As Integer, ByRef MenuHt As Integer, ByRef FrameWd As Integer)
         'タイトルバー・メニューバー・フレームサイズを求める
         TitleHt = GetSystemMetrics(4)               'タイトルバー高
         TitleHt += 9
         MenuHt = GetSystemMetrics(15)               'メニューバー高
         FrameWd = GetSystemMetrics(33)              'フレーム幅
     End Sub
+
+    Private Function GetSystemMetrics(ByVal nIndex As Integer) As Integer
+        'user32 がないので SystemInformation の値を返す
+        Select Case nIndex
+            Case 4 : Return SystemInformation.CaptionHeight
+            Case 15 : Return SystemInformation.MenuHeight
+            Case 33 : Return SystemInformation.FrameBorderSize.Height
+        End Select
+    End Function
 
     Public Function RsvRgst(ByRef RsvQ As Short, ByRef Rsv() As RsvStrct, ByRef ID As mdlID.IdStrct, ByRef Bfr() As Byte) As Short
         Return 0
