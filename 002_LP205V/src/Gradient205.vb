@@ -91,7 +91,7 @@ Module Gradient205
 
 
     Public Sub SetGradientStatusLabel(ByRef Lbl As ToolStripStatusLabel, ByVal GD As Gradient)
-        Dim bmap As New Bitmap(Lbl.Width, Lbl.Height)
+        Dim bmap As New Bitmap(IsMax(Lbl.Width, 1), Lbl.Height)     'Mono では空の AutoSize ラベルの幅が 0
         Dim g As Graphics = Graphics.FromImage(bmap)
 
         GradientSub(g, GD)
