@@ -1,0 +1,102 @@
+Imports System.Collections.Concurrent
+Imports System.IO
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+' Runs each test body on one UI thread, as the program runs, answers its dialogs by clicking their
+' buttons, and gives each test a data folder of its own (DP.lp points the program at it).
+Friend Module Ui
+    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private UiThread As Thread
+    Private ReadOnly Answers As New Queue(Of String)
+    Private AnswerTimer As System.Windows.Forms.Timer
+
+    Public Sub Run(ByVal body As Action)
+        If UiThread Is Nothing Then
+            UiThread = New Thread(Sub()
+                                      For Each a In Work.GetConsumingEnumerable()
+                                          a()
+                                      Next
+                                  End Sub)
+            UiThread.SetApartmentState(ApartmentState.STA)
+            UiThread.IsBackground = True
+            UiThread.Start()
+        End If
+        Dim err As Exception = Nothing
+        Dim done As New ManualResetEvent(False)
+        Work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         err = ex
+                     Finally
+                         Answers.Clear()
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.WaitOne(180000) Then Throw New TimeoutException("UI thread did not finish")
+        If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ' Queues the captions of the buttons to press, in order, on the dialogs that open next.
+    Public Sub Answer(ByVal ParamArray captions() As String)
+        For Each c In captions
+            Answers.Enqueue(c)
+        Next
+        If AnswerTimer Is Nothing Then
+            AnswerTimer = New System.Windows.Forms.Timer With {.Interval = 150}
+            AddHandler AnswerTimer.Tick, AddressOf PressNext
+            AnswerTimer.Start()
+        End If
+    End Sub
+
+    Private Sub PressNext(ByVal sender As Object, ByVal e As EventArgs)
+        If Answers.Count = 0 Then Exit Sub
+        For Each f As Form In Application.OpenForms
+            If f.Visible AndAlso f.Enabled Then
+                Dim b = FindButton(f, Answers.Peek())
+                If b IsNot Nothing Then
+                    Answers.Dequeue()
+                    b.PerformClick()
+                    Exit Sub
+                End If
+            End If
+        Next
+    End Sub
+
+    Private Function FindButton(ByVal c As Control, ByVal caption As String) As Button
+        For Each k As Control In c.Controls
+            If TypeOf k Is Button AndAlso k.Visible AndAlso k.Text.Replace("&", "").Trim() = caption Then Return k
+            Dim b = FindButton(k, caption)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    ' A new, empty data folder for the program, chosen through DP.lp as the program reads it.
+    Public Function FreshDataPath(ByVal name As String) As String
+        Dim root = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "205", "print205")
+        Dim dp = Path.Combine(Path.GetTempPath(), "lp205v-tests", name) & "\"
+        If Directory.Exists(dp) Then Directory.Delete(dp, True)
+        Directory.CreateDirectory(root)
+        File.WriteAllText(Path.Combine(root, "DP.lp"), """" & dp & """" & vbCrLf)
+        Return dp
+    End Function
+
+    ' The program's start path up to its settings (frmMain_Load's InitialVarSet and MainPrcs), in
+    ' a fresh data folder; the first-run question is answered OK.
+    Public Function StartIn(ByVal name As String) As String
+        Dim dp = FreshDataPath(name)
+        InitialVarSet()
+        Answer("OK")
+        Assert.Equal(CShort(0), MainPrcs(Forms.frmMain))
+        Return DataPath
+    End Function
+
+    ' The program's default form instances (My.Forms).
+    Public ReadOnly Property Forms As LP205V.My.MyProject.MyForms
+        Get
+            Return LP205V.My.MyProject.Forms
+        End Get
+    End Property
+End Module
