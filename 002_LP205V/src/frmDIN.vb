@@ -80,9 +80,9 @@ Friend Class frmDIN
     End Sub
     Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         CancelF = False
-        ' Hide, not Close, ends ShowDialog on confirm. The caller then reads txtDATA after the
-        ' modal loop returns.
-        Me.Hide()
+        ' DialogResult, not Close, ends ShowDialog on confirm (Mono enables the other forms again
+        ' only then). The caller then reads txtDATA after the modal loop returns.
+        Me.DialogResult = DialogResult.OK
     End Sub
     Private Sub cmdCancelbtn_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdCancelBtn.Click
         CancelF = True
@@ -90,7 +90,7 @@ Friend Class frmDIN
     End Sub
     Private Sub cmdOkBtn_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdOkBtn.Click
         CancelF = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     ''' <summary>
@@ -117,7 +117,7 @@ Friend Class frmDIN
         Dim TopT As Short
         Dim sFt, mFt As System.Drawing.Font
 
-        Const BtnHeight As Integer = 22 '21/06/16
+        Const BtnHeight As Integer = 24 '21/06/16
         Const BtnWidth As Integer = 60
         Const BtnGap As Integer = 2
         '

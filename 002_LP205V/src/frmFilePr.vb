@@ -92,7 +92,7 @@ Friend Class frmFilePr
                     .Parent = fraFilePr(TI)
                     .Text = InDt(TI)
                     .Width = 70
-                    .Height = 3
+                    .Height = .PreferredHeight
                     .TextAlign = System.Windows.Forms.HorizontalAlignment.Center
                     .Top = lblFilePr(TI).Top - 3
                     .Left = lblFilePr(TI).Left + LblToTxBoxLength
@@ -383,9 +383,10 @@ ErrorHandler:
     End Function
 
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-        ' -1 ends the loop in PrStart as a cancel. cmdStart sets 0 so the checks run.
+        ' -1 ends the loop in PrStart as a cancel. cmdStart sets 0 so the checks run. DialogResult,
+        ' not Hide, ends ShowDialog: Mono enables the other forms again only then.
         PrStartSel = -1
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 	Private Sub cmdPathName_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPathName.Click
@@ -399,7 +400,7 @@ ErrorHandler:
 	
 	Private Sub cmdStart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStart.Click
         PrStartSel = 0
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmFilePr_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

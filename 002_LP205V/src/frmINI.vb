@@ -32,8 +32,9 @@ Friend Class frmINI
             Exit Sub
         End If
         CancelFlag = False
-        ' Hide ends the modal ShowDialog call in MxRgst, which then reads CancelFlag.
-        Me.Hide()
+        ' DialogResult ends the modal ShowDialog call in MxRgst, which then reads CancelFlag (Mono
+        ' enables the other forms again only then, not after Hide).
+        Me.DialogResult = DialogResult.OK
     End Sub
     '************************************************************************************************
     '*  処理説明    :   中止の場合の処理

@@ -759,15 +759,16 @@ Friend Class frmLabelStat2
             Beep()
             If MsgBox("作業をキャンセルすると、設定値は変更前の値に戻ります" & vbCrLf & "よろしいですか？", MsgBoxStyle.YesNo, "設定のキャンセル") = MsgBoxResult.No Then Exit Sub
         End If
-        ' SelNm tells the caller how the dialog ended: -1 after Cancel, 0 after End. Hide keeps
-        ' the instance, so the caller can still read its fields.
+        ' SelNm tells the caller how the dialog ended: -1 after Cancel, 0 after End. Ending by
+        ' DialogResult keeps the instance, so the caller can still read its fields (and Mono enables
+        ' the other forms again, which it does not after Hide).
         SelNm = -1
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub cmdEND_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEnd.Click
         SelNm = 0
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     ''' <summary>

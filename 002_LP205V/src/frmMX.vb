@@ -134,23 +134,23 @@ Friend Class frmMX
                         ' MxCancelF reports the outcome: False when finished, True when cancelled.
                         mdlMX.MxCancelF = False
 
-                        Me.Hide()
                         FormCloseFlag = True
+                        Me.DialogResult = DialogResult.OK
                 End Select
             End With
         Else
             mdlMX.MxCancelF = False
 
-            Me.Hide()
             FormCloseFlag = True
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
     'キャンセルになった時の対応
     Public Sub MxCancel_Prcs()
         mdlMX.MxCancelF = True
-        Me.Hide()
         FormCloseFlag = True
+        Me.DialogResult = DialogResult.OK
     End Sub
     Private Function CancelSelect() As Integer
         'キャンセルになった時の対応

@@ -31,11 +31,9 @@ Friend Class frmPrStart
 		Dim MsgTxt As String
 		
 		FormSet(Sheet, LoPrFlag, StrtPos, FormPosX, FormPosY)
-		' The form is shown briefly so that udSheet can take focus, because a hidden control
-		' cannot receive it.
-		Me.Show()
-		udSheet.Focus()
-		Me.Hide()
+		' udSheet takes the focus when the dialog shows. (Shown and hidden first, the form would stay
+		' among Mono's open forms, and ShowDialog would disable it itself.)
+		Me.ActiveControl = udSheet
 		Do 
 			
 			Me.ShowDialog()
@@ -43,7 +41,9 @@ Friend Class frmPrStart
 			' A negative value means cancel, so no range checks run.
 			If PrStartSel < 0 Then Exit Do
 			
-			Sheet = udSheet.Value
+			' Parsed from the text as shown and kept in range, as Value does; Mono's Value can miss an
+			' edit typed after a value was read.
+			Sheet = Math.Max(Math.Min(Val(udSheet.Text), udSheet.Maximum), udSheet.Minimum)
 			If Sheet < 1 Or Sheet > MaxSheet Then
 				MsgTxt = "印刷数が異常です。" & vbCrLf & "( 1 ～ " & Format(MaxSheet) & " )"
 				MsgBox(MsgTxt)
@@ -51,7 +51,7 @@ Friend Class frmPrStart
 				' When LoPrFlag is 0 there is no label position to check, and StrtPos is left
 				' unchanged.
 				If LoPrFlag = 0 Then Exit Do
-				StrtPos = udPos.Value
+				StrtPos = Math.Max(Math.Min(Val(udPos.Text), udPos.Maximum), udPos.Minimum)
 				If StrtPos < 1 Or StrtPos > MaxPos Then
 					MsgTxt = "開始ﾗﾍﾞﾙ位置が異常です。" & vbCrLf & "( 1 ～ " & Format(MaxPos) & " )"
 					MsgBox(MsgTxt)
@@ -72,19 +72,20 @@ Friend Class frmPrStart
 	
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
 		PrStartSel = -1
-		Me.Hide()
+		Me.DialogResult = DialogResult.Cancel
 	End Sub
 	
 	Private Sub cmdStart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStart.Click
 		PrStartSel = 0
-		Me.Hide()
+		Me.DialogResult = DialogResult.OK
 	End Sub
 	
 	Private Sub frmPrStart_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim Cancel As Boolean = e.Cancel
 		Dim UnloadMode As CloseReason = e.CloseReason
-		' Closing from the title bar counts as cancel, the same as the cancel button.
-		If UnloadMode = CloseReason.UserClosing Then
+		' Closing from the title bar counts as cancel, the same as the cancel button. (Mono gives
+		' UserClosing for the buttons' DialogResult too; only the start button sets OK.)
+		If UnloadMode = CloseReason.UserClosing And DialogResult <> DialogResult.OK Then
 			PrStartSel = -1
 		End If
 	End Sub

@@ -310,9 +310,9 @@ Friend Class frmSelect
 	Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		If HelpOnF Then CloseHhelp()
 		SelCancelF = False
-		' Hide ends ShowDialog with SelCancelF False, and the caller then reads the grid's current
-		' row.
-		Me.Hide()
+		' DialogResult ends ShowDialog with SelCancelF False (Mono enables the other forms again only
+		' then, not after Hide), and the caller then reads the grid's current row.
+		Me.DialogResult = DialogResult.OK
 	End Sub
 	
 	Private Sub frmSelect_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated

@@ -809,9 +809,10 @@ Partial Class frmString
             EscOnFlag = True
 
         End If
-        ' SelNm is stored before Hide so the caller can read which button ended the dialog.
+        ' SelNm is stored before the dialog ends so the caller can read which button ended it.
+        ' DialogResult, not Hide: Mono enables the other forms again only then.
         SelNm = SelNmA
-        Hide()
+        DialogResult = DialogResult.OK
     End Sub
 
     ''' <summary>

@@ -237,16 +237,17 @@ Friend Class frmVar
     End Sub
 
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-        ' The caller reads -1 for cancel and 1 for OK after the form hides.
+        ' The caller reads -1 for cancel and 1 for OK after the dialog ends (by DialogResult, as
+        ' Mono enables the other forms again only then, not after Hide).
         VarSelNm = -1
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
     Private Sub cmdCancel_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdCancel.MouseDown
 
     End Sub
     Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         VarSelNm = 1
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 	
 	Private Sub frmVar_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
@@ -284,9 +285,9 @@ Friend Class frmVar
 
     Private Sub frmVar_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
-        ' Closing from the title bar is turned into Cancel, so VarSelNm becomes -1 and the form is
-        ' hidden rather than disposed and can be shown again.
-        If UnloadMode = CloseReason.UserClosing Then
+        ' Closing from the title bar (no button pressed yet) is turned into Cancel, so VarSelNm
+        ' becomes -1 and the form is hidden rather than disposed and can be shown again.
+        If UnloadMode = CloseReason.UserClosing And VarSelNm = 0 Then
             e.Cancel = True
             cmdCancel.PerformClick()
         End If

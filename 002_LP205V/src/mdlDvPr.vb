@@ -19,8 +19,9 @@ Module mdlDvPr
 
     Public FldTypeName() As String = {"文字", "バーコード", "ライン", "イメージ"}
     ' Index = BcType; QR is stored as 12 and listed last. 1, 3 and 4 take a thick-bar correction
-    ' in %, 2 and 5 a thick/thin ratio; NW7 has the start/stop characters.
-    Public BcTypeName() As String = {"", "JAN", "NW7", "UPC", "CODE128", "CODE39", "QR"}
+    ' in % (multi-width symbols; frmString tests them as "1 Or 4 Or 3", JAN13 with JAN8), 2 and 5
+    ' a thick/thin ratio (two-width symbols); NW7 has the start/stop characters. See DrawBcFld.
+    Public BcTypeName() As String = {"", "JAN13", "NW7", "CODE128", "JAN8", "CODE39", "QR"}
     Public QrLevel() As String = {"L", "M", "Q", "H"}
 
     Public Enum FldType
@@ -129,6 +130,8 @@ Module mdlDvPr
     Private PrSheet, PrPos, PrCnt As Integer
     Private PrX, PrY As Single
     Private PrStopF As Boolean
+    Private BcCtrl As Object                         'ﾊﾞｰｺｰﾄﾞ ｺﾝﾄﾛｰﾙ(BARCODE2Lib)
+    Private BcErrF As Boolean
 
     Public Function GetFmFileLen() As Integer
         Return FmHeadLen + DrvPrLen * MaxFldQ
@@ -188,6 +191,10 @@ Module mdlDvPr
         FmDvFileLen = GetFmFileLen()
         PrFileLen = GetPrFileLen()
         FmAllFileLen = GetFmAllFileLen()
+        If BcCtrl Is Nothing Then
+            BcCtrl = CreateObject("Barcode2.BarcodeCtrl")
+            AddHandler CType(BcCtrl, BARCODE2Lib._IBarcodeCtrlEvents_Event).Error, AddressOf BcCtrl_Error
+        End If
         Return 0
     End Function
 
@@ -212,12 +219,17 @@ Module mdlDvPr
     End Function
 
     ''' <summary>
-    ''' An empty name keeps the current (default) printer. Returns 0 when the printer exists.
+    ''' An empty or unknown name keeps the current (default) printer. Returns 0 when the printer exists.
     ''' </summary>
     Public Function SetNowPrName(ByVal PrinterName As String) As Short
         PrinterName = RTrim(Replace(PrinterName, vbNullChar, ""))
-        If PrinterName <> "" Then pdcPrinter.PrinterSettings.PrinterName = PrinterName
+        Dim kpName As String = pdcPrinter.PrinterSettings.PrinterName
+        Try
+            If PrinterName <> "" Then pdcPrinter.PrinterSettings.PrinterName = PrinterName
+        Catch ex As NullReferenceException              'Mono: 未登録のﾌﾟﾘﾝﾀ名 (名前は入り、IsValid は False)
+        End Try
         If pdcPrinter.PrinterSettings.IsValid Then Return 0
+        pdcPrinter.PrinterSettings.PrinterName = kpName
         Return -1
     End Function
 
@@ -350,8 +362,8 @@ Module mdlDvPr
     ''' <summary>
     ''' Lines split at line breaks. Pos 1 to 3 align each line over FldLen half-width characters
     ''' (half the font height times the width ratio each). Each character is drawn on its own at
-    ''' (0, 0) of a moved origin, which Mono's printing needs; a vertical ("@") font turns each
-    ''' full-width character left.
+    ''' (0, 0) of a moved origin as a filled outline, which Mono's printing needs (its DrawString
+    ''' draws fonts too large on paper); a vertical ("@") font turns each full-width character left.
     ''' </summary>
     Private Function DrawText(ByVal g As Graphics, ByRef DP As DrvPrStrct, ByVal dt As String, ByVal col As Color) As SizeF
         Dim em As Single = DP.FontSize * 25.4F / 72          'ﾌｫﾝﾄの縦ｻｲｽﾞ(mm)
@@ -400,7 +412,11 @@ Module mdlDvPr
                         g.RotateTransform(-90)
                         g.TranslateTransform(-cw(j) / rx / 2, -ch / 2)
                     End If
-                    g.DrawString(ln(i)(j), f, br, 0, 0, sf)
+                    Using gp As New Drawing2D.GraphicsPath
+                        gp.AddString(ln(i)(j), f.FontFamily, fs, em, PointF.Empty, sf)
+                        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                        g.FillPath(br, gp)
+                    End Using
                     g.Restore(st)
                     cx += cw(j) + gap
                 Next
@@ -411,14 +427,53 @@ Module mdlDvPr
     End Function
 
     ''' <summary>
-    ''' HOOK for barcode and QR fields (BcType 1-5, 12 = QR), origin at the field's top-left in mm:
-    ''' BARCODE2Lib's barcode control is to draw here and return the drawn size. Until then it draws
-    ''' nothing and returns a rough size so that the field can still be picked on the preview.
+    ''' Barcode and QR fields, drawn by BARCODE2Lib's barcode control. BcType → ENUM_TYPE: 1 JAN13 →
+    ''' tpJAN13, 2 NW7 → tpNW7, 3 CODE128 → tpCode128, 4 JAN8 → tpJAN8, 5 CODE39 → tpCode39, 12 QR →
+    ''' tpQRCode. The control turns the symbol itself (rt90 = 90° left, as Rot), so g's turn is
+    ''' undone and the symbol put where the turned field lies. An Error of the control leaves the
+    ''' field empty.
     ''' </summary>
     Private Function DrawBcFld(ByVal g As Graphics, ByRef DP As DrvPrStrct, ByVal dt As String) As SizeF
-        If DP.BcType = 12 Then Return New SizeF(DP.Element * 25, DP.Element * 25)
-        Return New SizeF(DP.Element * 11 * Len(dt), DP.BarHeight)
+        Dim tp() As BARCODE2Lib.ENUM_TYPE = {0, BARCODE2Lib.ENUM_TYPE.tpJAN13, BARCODE2Lib.ENUM_TYPE.tpNW7,
+            BARCODE2Lib.ENUM_TYPE.tpCode128, BARCODE2Lib.ENUM_TYPE.tpJAN8, BARCODE2Lib.ENUM_TYPE.tpCode39}
+        Dim pic As Image
+        Dim w, h As Single
+        With BcCtrl
+            .Type = If(DP.BcType = 12, BARCODE2Lib.ENUM_TYPE.tpQRCode, tp(DP.BcType))
+            .Rotate = CType(DP.Rot, BARCODE2Lib.ENUM_ROTATE)
+            .Unit = BARCODE2Lib.ENUM_UNIT.utMM
+            .Element = DP.Element
+            .BarHeight = DP.BarHeight
+            .BarRatio = DP.BarRatio
+            .BlackRatio = DP.BlackRatio
+            .BarColor = DP.BarColor
+            .Message = CType(DP.Message, BARCODE2Lib.ENUM_MESSAGE)
+            .CheckChar = CType(DP.CheckChar, BARCODE2Lib.ENUM_CHECKCHAR)
+            .CharWidth = DP.CharWidth
+            .CharHeight = DP.CharHeight
+            .CheckPattern = CType(DP.CheckPattern, BARCODE2Lib.ENUM_CHECKPATTERN)
+            .StartChar = DP.StartChar
+            .StopChar = DP.StopChar
+            .QRModel = CType(DP.QrModel - 1, BARCODE2Lib.ENUM_QRMODEL)
+            .QRLevel = CType(DP.QrLevel, BARCODE2Lib.ENUM_QRLEVEL)
+            BcErrF = False
+            pic = .get_GetEnhMetaFile(dt)
+        End With
+        If BcErrF Or pic Is Nothing Then Return SizeF.Empty
+        Using pic
+            w = pic.Width / pic.HorizontalResolution * 25.4F
+            h = pic.Height / pic.VerticalResolution * 25.4F
+            g.RotateTransform(90 * DP.Rot)
+            g.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
+            g.DrawImage(pic, If(DP.Rot = 2 Or DP.Rot = 3, -w, 0), If(DP.Rot = 1 Or DP.Rot = 2, -h, 0), w, h)
+        End Using
+        If DP.Rot Mod 2 = 1 Then Return New SizeF(h, w)
+        Return New SizeF(w, h)
     End Function
+
+    Private Sub BcCtrl_Error(ByRef err As BARCODE2Lib.ENUM_ERRORTYPE)
+        BcErrF = True
+    End Sub
 #End Region
 
 #Region "印刷"
@@ -438,6 +493,7 @@ Module mdlDvPr
                 .Margins = New Printing.Margins(0, 0, 0, 0)
                 .PaperSize = New Printing.PaperSize("Custom", CInt(FM.PPx / 0.254), CInt(FM.PPy / 0.254))
             End With
+            pdcPrinter.PrinterSettings.Copies = 1                 '部数はﾌﾟﾘﾝﾀの設定によらない
             pdcPrinter.Print()
         Catch ex As Exception
             Return -1

@@ -522,10 +522,11 @@ ErrExit:
 
 		On Error GoTo ErrExit
 		regQ = regQ + 1
-		' ReDim Preserve can only resize the last dimension. Pairs go in rows 1 and 2.
-		ReDim Preserve RegDt(2, regQ)
-		RegDt(1, regQ) = dt1
-		RegDt(2, regQ) = dt2
+		' ReDim Preserve can only resize the last dimension, so an empty table is made anew.
+		' Pairs go in rows 0 and 1, entry n in column n-1, as MxRead and MxWrite keep them.
+		If regQ = 1 Then ReDim RegDt(1, 0) Else ReDim Preserve RegDt(1, regQ - 1)
+		RegDt(0, regQ - 1) = dt1
+		RegDt(1, regQ - 1) = dt2
 		TblAdd2 = 0
 		Exit Function
 		'レジストリ追加でエラー

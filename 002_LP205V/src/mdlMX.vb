@@ -168,7 +168,7 @@ Module mdlMX
                 ' Tables longer than MaxDataQ are cut to MaxDataQ rows before they are shown.
                 If MX.DataQ > MX.MaxDataQ Then
                     MX.DataQ = MX.MaxDataQ
-                    ReDim Preserve data(MX.ItemQ, MX.DataQ)
+                    ReDim Preserve data(MX.ItemQ - 1, MX.DataQ - 1)
                 End If
             End If
             With frmMX
@@ -490,8 +490,8 @@ Next1:
                             ' A result of 0 clears MxCancelF and hides the form, so MxRgst
                             ' saves the edits before the other file is read.
                             If frmMSG.MsgYesNo("変更したデータを保存しますか。", "別ファイル読込", frmMX, 0, 0, 0) = 0 Then
+                                .MxCancel_Prcs()
                                 MxCancelF = False
-                                .Hide()
                             Else
                                 .MxCancel_Prcs()
                             End If
@@ -675,7 +675,7 @@ Next1:
                 SetDefaultButton(.cmdMxSel(i), 0, -2, -2)
 
                 With .cmdMxSel(i)
-                    .Height = 24
+                    .Height = 26
                     .Width = 60
                     .Top = 0
                     .Left = SelBtnGap + 2
@@ -1155,9 +1155,9 @@ FileClose1:
             ' A file of zero bytes is reported as an error, while a missing file or an empty
             ' name gives an empty table and returns 0.
             If Wline.Length < 1 Then Throw New System.Exception("ファイル内容が異常です")
-            ' Encoding.Default is the system ANSI code page, not UTF-8. A file saved in
+            ' Shift-JIS (the ANSI code page of Japanese Windows), not UTF-8. A file saved in
             ' another encoding reads as garbled text.
-            ChrBuf = My.Computer.FileSystem.ReadAllText(FileName, System.Text.Encoding.Default)   '2005.4.22
+            ChrBuf = My.Computer.FileSystem.ReadAllText(FileName, System.Text.Encoding.GetEncoding(932))   '2005.4.22
             ' Only CR and LF at the very ends are trimmed, so a file with no trailing newline
             ' still ends in a complete line. Inner blank lines stay and become empty rows.
             ChrBuf = ChrBuf.Trim(ControlChars.Cr, ControlChars.Lf)
@@ -1165,10 +1165,7 @@ FileClose1:
                 p = InStr(ChrBuf, ControlChars.CrLf)         '１行ごとの処理
                 If p > 0 Then
                     LnBuff = Left(ChrBuf, p - 1)
-                    ' The text is cut just after the CR, so the next line still starts with an
-                    ' LF. That LF ends up in its first field; MxWriteAdrs trims LF from each
-                    ' field before writing.
-                    ChrBuf = Mid(ChrBuf, p + 1)
+                    ChrBuf = Mid(ChrBuf, p + 2)
                 Else
                     LnBuff = ChrBuf
                     ChrBuf = ""
@@ -1242,7 +1239,7 @@ FileClose1:
             Next
             ' Fields are written unquoted and joined with commas, with a CRLF after each row.
             ' When ApndFlag is False the whole file is replaced.
-            My.Computer.FileSystem.WriteAllText(FileName, LineData, ApndFlag, System.Text.Encoding.Default)
+            My.Computer.FileSystem.WriteAllText(FileName, LineData, ApndFlag, System.Text.Encoding.GetEncoding(932))
             MxWriteAdrs = DtQ
         Catch ex As System.Exception
             Beep()
@@ -1294,8 +1291,8 @@ FileClose1:
         ConvAdrsMark = dt
     End Function
     ''' <summary>
-    ''' ik sizes the column arrays from MX.ItemQ, so this must run after ItemQ is known. It
-    ''' fills columns 1 and 2, so ItemQ must be at least 2. Column 0 is the row-number column.
+    ''' The table has two columns (1 and 2), so ItemQ is set to 2 even when no file was read.
+    ''' Column 0 is the row-number column.
     ''' </summary>
     Private Sub MxDefineVarName(ByRef file As String)
         '
@@ -1308,6 +1305,7 @@ FileClose1:
         Dim ik As Short
         Dim i As Short
 
+        MX.ItemQ = 2
         ik = MX.ItemQ + 1
 
         MX.MainKey = 1                  '          Mxを検索するキーNo  0:MX-No

@@ -1061,7 +1061,7 @@ ERQuit:
     Public Function FilePrint(ByRef FM As mdlDvPr.FmDvStrct, ByRef PRSN As PrSnStrct, ByRef SnFlag As Boolean) As Short
         Static lastPos As Short
         Dim endF As Short
-        Dim fNum As Integer
+        Dim fNum As IO.StreamReader
         Dim lineDt As String
         Dim multiF As Short
         If FM.LblXq > 1 Or FM.LblYq > 1 Then
@@ -1096,36 +1096,36 @@ ERQuit:
             ' The whole row range is printed Repeat times, reopening the file from the start each
             ' time.
             Do While FlPr.NowRepeat <= FlPr.Repeat
-                fNum = FreeFile()
-                FileOpen(fNum, FlPr.PathName, OpenMode.Input)
-                If EOF(fNum) Then
+                ' Read in Shift-JIS as on Japanese Windows (Mono's LineInput reads UTF-8).
+                fNum = New IO.StreamReader(FlPr.PathName, System.Text.Encoding.GetEncoding(932))
+                If fNum.EndOfStream Then
                     endF = 1
-                    FileClose(fNum)
+                    fNum.Close()
                     Exit Do
                 End If
                 FlPr.NowPrintRow = 1
                 ' Skips lines until the cursor reaches StartRowNm. With StartRowNm 3 and PrintRowQ
                 ' 5, rows 3 to 7 are printed.
                 Do While FlPr.NowPrintRow < FlPr.StartRowNm      '開始行まで読み飛ばす
-                    If EOF(fNum) Then
+                    If fNum.EndOfStream Then
                         endF = 1
                         Exit Do
                     End If
-                    lineDt = LineInput(fNum)
+                    lineDt = fNum.ReadLine()
                     FlPr.NowPrintRow += 1
                 Loop
                 If endF <> 0 Then
-                    FileClose(fNum)
+                    fNum.Close()
                     Exit Do
                 End If
                 ' endF 1 means the file ran out before the requested rows and produces the
                 ' shortage message. endF -1 means printing failed.
                 Do While FlPr.NowPrintRow < FlPr.StartRowNm + FlPr.PrintRowQ
-                    If EOF(fNum) Then
+                    If fNum.EndOfStream Then
                         endF = 1
                         Exit Do
                     End If
-                    lineDt = LineInput(fNum)
+                    lineDt = fNum.ReadLine()
                     FlPr.NowPrintRow += 1
                     ' The row must be split into FlPr before PrDtMainSet, because DvPrConvVarData
                     ' reads its fields from FlPr.PrintData.
@@ -1138,7 +1138,7 @@ ERQuit:
                         Exit Do
                     End If
                 Loop
-                FileClose(fNum)
+                fNum.Close()
                 FlPr.NowRepeat += 1
             Loop
             FlPr.PrintFlag = 0

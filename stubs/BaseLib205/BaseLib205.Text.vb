@@ -67,6 +67,7 @@ Namespace BaseLib205
 
         ''' <summary>0: the file exists, 1: it does not (63), -1: the name is not usable.</summary>
         Public Function FileCheck(ByVal Path As String) As Short
+            If Path & "" = "" Then Return 1
             Try
                 Return If(File.Exists(System.IO.Path.GetFullPath(Path)), 0, 1)
             Catch ex As Exception
