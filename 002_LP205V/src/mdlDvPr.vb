@@ -343,6 +343,8 @@ Module mdlDvPr
                 ' the image's own size (times ImgDpiOfst) and is kept in the field.
                 Try
                     Using img As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(ImageFilePath & RTrim(DP.FontName))))
+                        ' Mono gives 0 dpi for a picture that holds no resolution: it is taken at 96 dpi.
+                        If img.HorizontalResolution = 0 Then CType(img, Bitmap).SetResolution(96, 96)
                         If DP.ImgWidth = 0 Then DP.ImgWidth = img.Width / img.HorizontalResolution * 254 * PrImgDpiOfst
                         If DP.ImgHeight = 0 Then DP.ImgHeight = img.Height / img.VerticalResolution * 254 * PrImgDpiOfst
                         w = DP.ImgWidth / 10.0F : h = DP.ImgHeight / 10.0F

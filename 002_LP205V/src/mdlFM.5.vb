@@ -171,7 +171,9 @@ Partial Module mdlFM
                     SetDefaultButton(.cmdFmSel2(j - 1), 0, -2, -2)
                     With .cmdFmSel2(j - 1)
                         .Font = Font80
-                        .Height = 20
+                        ' Tall enough for Mono to draw the caption (it leaves a text that does
+                        ' not fit undrawn).
+                        .Height = 24
                         .Width = 65
                         .Visible = True
                         .Top = VertPoint

@@ -138,6 +138,7 @@ Module mdlSub
         If Right(FrDriv, 1) <> "\" Then FrDriv = FrDriv & "\"
         If Right(ToDriv, 1) <> "\" Then ToDriv = ToDriv & "\"
 
+        On Error GoTo ErrTrap
         fO.copyfile(FrDriv & SearchKey, ToDriv)
 
         '-- 印字内容データがイメージデータ付きならば、そのデータも移行する --
@@ -148,8 +149,8 @@ Module mdlSub
                 SearchKey = "*.*"
                 ToDriv = ToDriv & "images\"
                 ' MkDir fails when the images folder already exists, so errors are ignored for
-                ' that one call. From the next line on they go to ErrTrap, which removes the
-                ' progress message.
+                ' that one call. From the next line on they go back to ErrTrap, which removes
+                ' the progress message.
                 On Error Resume Next
                 MkDir(ToDriv)
                 On Error GoTo ErrTrap
