@@ -109,8 +109,8 @@ Friend Class frmFM
 			InpData = RTrim(.CurrentCell.Value)
 		End With
 		
-		' Result 1 resumes editing, 2 cancels and closes, anything else only hides the form so it
-		' is not disposed.
+		' Result 1 resumes editing, 2 cancels and closes, anything else only ends the dialog so the
+		' form is not disposed (by DialogResult: Mono enables the other forms again only then).
 		Result = CheckFmData(InpData, CShort(FldCell), CShort(FldRow), 1)
 		Select Case Result
 			Case 1
@@ -118,7 +118,7 @@ Friend Class frmFM
 			Case 2
 				Cancel_Prcs()
 			Case Else
-				Hide()
+				DialogResult = DialogResult.OK
 		End Select
 	End Sub
 

@@ -90,7 +90,6 @@ Friend Class frmFilePr
                 udFilePr(TI) = New System.Windows.Forms.NumericUpDown
                 With udFilePr(TI)
                     .Parent = fraFilePr(TI)
-                    .Text = InDt(TI)
                     .Width = 70
                     .Height = .PreferredHeight
                     .TextAlign = System.Windows.Forms.HorizontalAlignment.Center
@@ -99,6 +98,7 @@ Friend Class frmFilePr
                     .Increment = 1
                     .Minimum = 1
                     .Maximum = 30000
+                    .Text = InDt(TI)                    '範囲の設定後 (先に入れると Minimum で 1 に戻る)
                     ' Q keeps the tab order the same as the on-screen order: path, the four
                     ' counts, start position, then the buttons.
                     .TabIndex = Q
@@ -406,11 +406,10 @@ ErrorHandler:
     Private Sub frmFilePr_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
-        ' Closing with the title bar button is turned into a cancel, so PrStartSel becomes -1 and
-        ' the form is hidden rather than closed while PrStart still reads its controls.
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
-            e.Cancel = True
-            cmdCancel.PerformClick()
+        ' Closing with the title bar button counts as a cancel, so PrStartSel becomes -1. (Mono gives
+        ' UserClosing for the buttons' DialogResult too, and cancelling there keeps the dialog open.)
+        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing And DialogResult <> DialogResult.OK Then
+            PrStartSel = -1
         End If
     End Sub
 End Class

@@ -506,10 +506,15 @@ Partial Friend Class frmMain
             Holdatrbt = GetFldAtrbt(Holdshp) Mod 10
         End If
         ' A right click or left double click opens field settings, for the field under the cursor
-        ' or for a new one at the click point.
+        ' or for a new one at the click point. Mono counts the press after a double click whose
+        ' release went to the dialog as a second click again, so that press counts as single.
+        Static DblDlgF As Boolean
+        Dim AfterDblDlg As Boolean = DblDlgF
+        DblDlgF = False
         If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Or _
            (eventArgs.Button = System.Windows.Forms.MouseButtons.Left And _
-           eventArgs.Clicks = 2) Then
+           eventArgs.Clicks = 2 And Not AfterDblDlg) Then
+            DblDlgF = (eventArgs.Button = System.Windows.Forms.MouseButtons.Left)
             If Holdatrbt = 2 Then  '背景モード
                 rtn = SelFldMode(Holdatrbt)
                 Select Case rtn

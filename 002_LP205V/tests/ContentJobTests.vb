@@ -4,21 +4,24 @@ Imports System.Linq
 ' Jobs 6-10 of issue 10: variable data, the text window, print contents as a list, saving and the
 ' print dialog, each through the function or form its menu or button runs.
 Public Class ContentJobTests
-    ' Runs act once a form of type T is on screen, as a user working in it.
-    Private Shared Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
-        Dim tm As New Timer With {.Interval = 100}
+    ' Runs acts(i) at the i-th time a form of type T comes on screen, as a user working in it.
+    Private Shared Sub WhenShown(Of T As Form)(ByVal ParamArray acts() As Action(Of T))
+        Dim tm As New Timer With {.Interval = 100}, n = 0, was = False
         AddHandler tm.Tick, Sub()
                                 Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Exit Sub
-                                tm.Stop()
-                                act(f)
+                                If f IsNot Nothing And Not was Then
+                                    n += 1
+                                    If n = acts.Length Then tm.Stop()
+                                    acts(n - 1)(f)
+                                End If
+                                was = f IsNot Nothing
                             End Sub
         tm.Start()
     End Sub
 
-    ' The main window over a saved label of text fields (the last used), started as the user
-    ' starts it; a 2 x 2 sheet when multi.
-    Private Shared Sub Launch(ByVal texts() As String, Optional ByVal multi As Boolean = False)
+    ' A saved label "ラベル" of text fields, loaded as the main window holds it; a 2 x 2 sheet
+    ' when multi.
+    Private Shared Sub Seed(ByVal texts() As String, Optional ByVal multi As Boolean = False)
         GetFmNewDt(FMDV)
         FMDV.FmNam = "ラベル"
         FMDV.fldQ = texts.Length
@@ -29,24 +32,105 @@ Public Class ContentJobTests
         Next
         If multi Then FMDV.Lx = 50 : FMDV.Ly = 30 : FMDV.PPx = 100 : FMDV.PPy = 60 : FMDV.LblXq = 2 : FMDV.LblYq = 2
         FmAllWrite(DataPath, FmPrimV, "ラベル", FMDV, PRSN)
-        IT.FmDataName = "ラベル"
-        InitWrite(InitFile, IT)
-        Forms.frmMain = Nothing
-        Forms.frmMain.Show()
+        FmAllRead(DataPath, FmPrimV, "ラベル", FMDV, PRSN)
+        ChangeFmPr2(FMDV, PRSN)
     End Sub
 
-    ' Clicks the item of the main window's menu bar that has this text.
-    Private Shared Sub Menu(ByVal text As String)
-        Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
+    ' J6: from the field dialog's 変数 button, a serial with max below min is refused and the box
+    ' comes back; corrected, the serial goes with the field, and the other windows work again.
+    <Fact>
+    Public Sub SerialMaxBelowMinRefusedThenKept()
+        Ui.Run(Sub()
+                   StartIn("serial")
+                   Seed({"A0001"})
+                   With PRSN.SnData(0)
+                       .SnStartPos = 2 : .SnSp = 4 : .SnMin = 10 : .SnMax = 5 : .SnStep = 1 : .SnRepeat = 2
+                   End With
+                   Dim other As New Form
+                   other.Show()
+                   WhenShown(Of frmString)(Sub(f)
+                                               f.chkVar.CheckState = CheckState.Checked
+                                               Console.WriteLine("DBG str " & f.cmdVar.Enabled & f.Enabled & f.fraString.Enabled & f.chkVar.Checked)
+                                               f.cmdVar.PerformClick()
+                                               Console.WriteLine("DBG str2 ")
+                                               Ui.Answer("終　了")
+                                           End Sub)
+                   WhenShown(Of frmVar)(Sub(v)
+                                          Console.WriteLine("DBG var1 " & v.txtSN(2).Text & " " & v.txtSN(3).Text)
+                                          Ui.Answer("終了", "OK")
+                                        End Sub,
+                                        Sub(v)
+                                            v.txtSN(2).Text = "1"
+                                            v.txtSN(3).Text = "9999"
+                                            Console.WriteLine("DBG var2")
+                                            Ui.Answer("終了")
+                                        End Sub)
+                   Console.WriteLine("DBG rg " & FmFldRgst(1, 0, 0, 0))
+                   ChangeFmPr(FMDV, PRSN)
+                   Assert.Equal(CShort(1), PRSN.VarType_Renamed(0))
+                   Assert.Equal(9999, PRSN.SnData(0).SnMax)
+                   Assert.Equal(CShort(2), PRSN.SnData(0).SnRepeat)
+                   Assert.True(other.Enabled)
+                   other.Dispose()
+               End Sub)
+    End Sub
+
+    ' J6: external variables named in the box are added to the table file one after another.
+    <Fact>
+    Public Sub NewExternalVariablesAddedToTable()
+        Ui.Run(Sub()
+                   StartIn("varname")
+                   Seed({"東京", "大阪"})
+                   For Each i In {0, 1}
+                       WhenShown(Of frmString)(Sub(f)
+                                                   f.chkVar.CheckState = CheckState.Checked
+                                                   f.cmdVar.PerformClick()
+                                                   Ui.Answer("終　了")
+                                               End Sub)
+                       WhenShown(Of frmVar)(Sub(v)
+                                                v.optVar(3).Checked = True
+                                                v.cboVarName.Text = {"店", "支店"}(i)
+                                                Ui.Answer("終了", "は  い")
+                                            End Sub)
+                       FmFldRgst(i + 1, 0, 0, 0)
+                   Next
+                   Dim q As Short, tbl(,) As String = Nothing
+                   MxRead(VarNameFile, 0, q, tbl)
+                   Assert.Equal(CShort(2), q)
+                   Assert.Equal({"店", "東京", "支店", "大阪"}, tbl.Cast(Of String).Take(4))
+               End Sub)
+    End Sub
+
+    ' J7: the text window, left in use, opens with the field dialog; a long text typed there
+    ' becomes the field's text, and its font size is kept for the next time.
+    <Fact>
+    Public Sub TextWindowFillsFieldAndKeepsSize()
+        Ui.Run(Sub()
+                   StartIn("textwdw")
+                   Seed({"短い"})
+                   IT.TextWdwUseF = 1
+                   WhenShown(Of frmTextWdw)(Sub(w)
+                                                w.txtStringBox.Text = "一行目" & vbCrLf & "二行目の長い文"
+                                                w.udFontSize.Value = 30
+                                                Ui.Answer("終　了")
+                                            End Sub)
+                   FmFldRgst(1, 0, 0, 0)
+                   ChangeFmPr(FMDV, PRSN)
+                   Assert.Equal("一行目" & vbCrLf & "二行目の長い文", PRSN.PrDt(0))
+                   Assert.Equal(CShort(30), IT.TextWdwFontSize)
+                   Assert.Empty(Application.OpenForms.OfType(Of frmTextWdw))
+               End Sub)
     End Sub
 
     ' J8: in the list a text is edited and its field moved up; 登録 saves the label in that order
-    ' and gives the main window back.
+    ' and gives the other windows back.
     <Fact>
     Public Sub ContentsListEditsMovesAndSaves()
         Ui.Run(Sub()
                    StartIn("contents")
-                   Launch({"A", "B", "C"})
+                   Seed({"A", "B", "C"})
+                   Dim other As New Form
+                   other.Show()
                    WhenShown(Of frmFM)(Sub(f)
                                            With f.FmGrid
                                                .CurrentCell = .Item(1, 1)
@@ -57,13 +141,81 @@ Public Class ContentJobTests
                                            f.cmdFmSel2(FmSelMoveUp).PerformClick()
                                            f.cmdFmSel2(FmSelEnd).PerformClick()
                                        End Sub)
-                   Menu("印字内容変更")
+                   PrRgstB(PrFile, New mdlID.IdStrct, Nothing, FmFile, FMDV, FMID, Fmbfr, 0, "ラベル", PRSN, 1, 0, 1)
                    Dim pr As PrSnStrct, fm As FmDvStrct
+                   pr.Initialize()
                    FmAllRead(DataPath, FmPrimV, "ラベル", fm, pr)
                    Assert.Equal({"A", "C", "Bx"}, pr.PrDt.Take(3))
                    Assert.Equal({5.0F, 21.0F, 13.0F}, fm.FldDt.Take(3).Select(Function(d) d.y))
-                   Assert.True(Forms.frmMain.Enabled)
-                   Forms.frmMain = Nothing
+                   Assert.True(other.Enabled)
+                   other.Dispose()
+               End Sub)
+    End Sub
+
+    Private Shared Iterator Function All(ByVal c As Control) As IEnumerable(Of Control)
+        For Each k As Control In c.Controls
+            Yield k
+            For Each j In All(k)
+                Yield j
+            Next
+        Next
+    End Function
+
+    ' J9: 上書き保存 writes the edit to the label's file; 名前を付けて保存 refuses a name over 30
+    ' half-width characters, then saves under the name typed next.
+    <Fact>
+    Public Sub SaveAndSaveUnderANewName()
+        Ui.Run(Sub()
+                   StartIn("save")
+                   Seed({"A"})
+                   Dim pr As PrSnStrct, fm As FmDvStrct
+                   pr.Initialize()
+                   PRSN.PrDt(0) = "B"
+                   Assert.Equal(CShort(0), FmDtSave("ラベル", PRSN, 0))
+                   FmAllRead(DataPath, FmPrimV, "ラベル", fm, pr)
+                   Assert.Equal("B", pr.PrDt(0))
+                   WhenShown(Of Form)(Sub(f) All(f).OfType(Of ComboBox).First().Text = New String("x"c, 31),
+                                      Sub(f) All(f).OfType(Of ComboBox).First().Text = "別名")
+                   Ui.Answer("Save", "OK", "Save")
+                   Dim name = "ラベル"
+                   Assert.Equal(0, FmNewSave(name, FMDV, PRSN))
+                   Assert.Equal("別名", name)
+                   FmAllRead(DataPath, FmPrimV, "別名", fm, pr)
+                   Assert.Equal("別名", RTrim(fm.FmNam))
+                   Assert.Equal("B", pr.PrDt(0))
+               End Sub)
+    End Sub
+
+    ' J10: 印刷 on a 2 x 2 sheet refuses start position 5, then prints 3 labels from position 2:
+    ' in demo mode every field starts with "0", the serial advances after its repeat of 2, and
+    ' the status bar counts the labels.
+    <Fact>
+    Public Sub PrintDialogSheetCountStartPositionDemoAndCounters()
+        Ui.Run(Sub()
+                   StartIn("print")
+                   Seed({"A0001", "東京"}, True)
+                   PRSN.VarType_Renamed(0) = 1
+                   With PRSN.SnData(0)
+                       .SnStartPos = 2 : .SnSp = 4 : .SnMin = 1 : .SnMax = 9999 : .SnStep = 1 : .SnRepeat = 2
+                   End With
+                   DemoF = True
+                   Forms.frmMain.FormInit(False, True, 1)
+                   Forms.frmMain.FormSet(1)
+                   Dim q = IT.AllPrintQ, snF As Boolean
+                   WhenShown(Of frmPrStart)(Sub(f)
+                                                f.udSheet.Value = 3
+                                                f.udPos.Value = 5
+                                                Ui.Answer("印刷開始", "OK")
+                                            End Sub,
+                                            Sub(f)
+                                                f.udPos.Value = 2
+                                                Ui.Answer("印刷開始")
+                                            End Sub)
+                   Assert.Equal(CShort(0), SnglPrint(FMDV, PRSN, snF))
+                   Assert.True(snF)
+                   Assert.Equal({"00002", "0京"}, PRSN.RealDt.Take(2))
+                   Assert.Equal(q + 3, IT.AllPrintQ)
+                   Assert.Equal("３ ", Forms.frmMain.TssLabel(3).Text)
                End Sub)
     End Sub
 End Class

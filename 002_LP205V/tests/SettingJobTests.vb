@@ -19,6 +19,8 @@ Public Class SettingJobTests
     Public Sub FilePrintFillsCsvFieldRowByRowUntilTheFileRunsOut()
         Ui.Run(Sub()
                    StartIn("fileprint")
+                   Forms.frmMain.FormInit(False, True, 1)     'StartPrcs' steps after MainPrcs
+                   Forms.frmMain.FormSet(1)
                    Dim csv = DataPath & "adrs.csv"
                    File.WriteAllText(csv, "山田,様" & vbCrLf & "鈴木,殿" & vbCrLf, Text.Encoding.GetEncoding(932))
                    DemoF = False
@@ -63,6 +65,8 @@ Public Class SettingJobTests
     Public Sub CounterAndOffsetsRefuseOutOfRangeAndKeepTheRest()
         Ui.Run(Sub()
                    StartIn("offsets")
+                   Forms.frmMain.FormInit(False, True, 1)     'StartPrcs' steps after MainPrcs
+                   Forms.frmMain.FormSet(1)
                    IT.PrBaseX = 50.5
                    Ui.Answer("実行", "Retry", "実行", "Cancel")
                    RegSetData()
@@ -90,8 +94,8 @@ Public Class SettingJobTests
                                                With Forms.frmINI
                                                    .ChkData(0).Checked = True
                                                    .ChkData(1).Checked = True
-                                                   .cboData(2).SelectedIndex = 2
-                                                   .cboData(3).SelectedIndex = 0
+                                                   .cboData(2).SelectedIndex = 4
+                                                   .cboData(3).SelectedIndex = 2
                                                    .ChkData(4).Checked = True
                                                    .cmdOK.PerformClick()
                                                End With
@@ -102,7 +106,7 @@ Public Class SettingJobTests
                    Dim back As mdlIni.InitStrct
                    back.Initialize()
                    InitRead(InitFile, back)
-                   Assert.Equal({1S, 1S, 2S, 0S, 1S}, {back.Pr1F, back.FilePrSelMode, back.FormColorType, CShort(back.ImgIntplt), back.KeyType})
+                   Assert.Equal({1S, 1S, 4S, 2S, 1S}, {back.Pr1F, back.FilePrSelMode, back.FormColorType, CShort(back.ImgIntplt), back.KeyType})
                    Assert.Equal(CShort(0), MainPrcs(Forms.frmMain))
                    Assert.Equal(1, BaseLib205.Key205.Type)
                End Sub)

@@ -1,21 +1,20 @@
 Imports System.IO
 Imports System.Linq
+Imports System.Text
 
 ' Jobs 16-20 of issue 11: address book, data folder, version, exit and the emergency save.
 Public Class SystemJobTests
-    ' A label saved and named the last one used, as an earlier session leaves them.
-    Private Shared Sub SeedLabel(ByVal name As String)
-        GetFmNewDt(FMDV)
-        FMDV.FmNam = name
-        FmAllWrite(DataPath, FmPrimV, name, FMDV, PRSN)
-        IT.FmDataName = name
-        InitWrite(InitFile, IT)
-    End Sub
+    Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding(932)
 
-    ' The program's start as the user gets it: a new main window, whose Load starts the program.
-    Private Shared Sub Launch()
-        Forms.frmMain = Nothing
-        Forms.frmMain.Show()
+    ' A saved label opened as the start opens it (StartPrcs: main window and menus, RegName and
+    ' the label read); the start itself reads the command line, which here is the test runner's.
+    Private Shared Sub Open(ByVal name As String)
+        GetFmNewDt(FMDV)
+        FmAllWrite(DataPath, FmPrimV, name, FMDV, PRSN)
+        Forms.frmMain.FormInit(False, True, 1)
+        FmAllRead(DataPath, FmPrimV, name, FMDV, PRSN)
+        ChangeFmPr2(FMDV, PRSN)
+        GetType(frmMain).GetField("RegName", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Forms.frmMain, name)
     End Sub
 
     ' Clicks the item of the main window's menu bar that has this text.
@@ -27,46 +26,106 @@ Public Class SystemJobTests
     ' test process goes on.
     Private Shared Sub NoExit(ByVal body As Action)
         Dim h As FormClosingEventHandler = Sub(s, e) e.Cancel = e.Cancel Or e.CloseReason = CloseReason.ApplicationExitCall
-        Dim fs = Application.OpenForms.Cast(Of Form).ToList()
-        fs.ForEach(Sub(f) AddHandler f.FormClosing, h)
-        body()
-        fs.ForEach(Sub(f) RemoveHandler f.FormClosing, h)
+        Using g As New Form
+            g.Show()
+            Dim fs = Application.OpenForms.Cast(Of Form).ToList()
+            fs.ForEach(Sub(f) AddHandler f.FormClosing, h)
+            body()
+            fs.ForEach(Sub(f) RemoveHandler f.FormClosing, h)
+        End Using
     End Sub
 
-    ' J19: 終了 asks to save the edit (a zoom change), saves it, keeps the window position and
-    ' the label in INIT.lp; a start then opens that label with no question.
+    ' J16: a CSV of more rows than the book holds opens cut to 1000 rows, with the marks as codes;
+    ' the first row is deleted and the rest saved back as CSV.
+    <Fact>
+    Public Sub AddressBookOpensDeletesAndSavesCsv()
+        Ui.Run(Sub()
+                   StartIn("adrs")
+                   IT.AdrsPathName = DataPath & "adrs.csv"
+                   File.WriteAllText(IT.AdrsPathName, "山田,様,,,,100-0001,東京" & vbCrLf & "鈴木,ちゃん,部長,,,100-0002,大阪" & vbCrLf &
+                                     String.Join(vbCrLf, Enumerable.Range(3, 999).Select(Function(i) "x" & i)) & vbCrLf, SJIS)
+                   Ui.Answer("削　除", "は  い", "登　録", "Save")
+                   AdrsRgst()
+                   Assert.Equal("鈴木", Forms.frmMX.Dgrid.Item(1, 0).Value)
+                   Dim back = File.ReadAllLines(IT.AdrsPathName, SJIS)
+                   Assert.Equal(999, back.Length)
+                   Assert.Equal("鈴木,ちゃん,部長,,,1000002,大阪,,,,,", back(0))
+                   Assert.Equal("x1000,,,,,,,,,,,", back(998))
+               End Sub)
+    End Sub
+
+    ' J17: the same folder changes nothing; a new one is written to DP.lp, and the start then
+    ' takes its settings and files from there.
+    <Fact>
+    Public Sub DataFolderChangeRewritesDpLp()
+        Ui.Run(Sub()
+                   Dim old = StartIn("dpath")
+                   Ui.Answer("OK")
+                   Assert.Equal(-1S, ChangeDataPath())
+                   Ui.Answer("Make New Folder", "OK")
+                   Assert.Equal(0S, ChangeDataPath())
+                   Dim nd = DataPath
+                   Assert.StartsWith(old, nd)
+                   Assert.NotEqual(old, nd)
+                   InitialVarSet()
+                   Ui.Answer("OK")
+                   Assert.Equal(0S, MainPrcs(Forms.frmMain))
+                   Assert.Equal(nd, DataPath)
+                   Assert.Equal(nd & "INIT.lp", InitFile)
+                   Assert.True(Directory.Exists(nd & "images"))
+               End Sub)
+    End Sub
+
+    ' J18: バージョン表示 shows the splash as a box, with " Demo" in demo mode, closed by 終了.
+    <Fact>
+    Public Sub VersionShowsSplashBoxWithDemo()
+        Ui.Run(Sub()
+                   StartIn("version")
+                   Version &= " Demo"
+                   Forms.frmMain.FormInit(False, True, 1)
+                   Ui.Answer("終了")
+                   Menu("バージョン表示")
+                   Assert.Equal(" Ver. 4.6.0.0 Demo", Forms.frmSplash._lblVersion_1.Text)
+                   Assert.False(Forms.frmSplash.Visible)
+               End Sub)
+    End Sub
+
+    ' J19: 終了 asks to save the edit (a zoom change) and saves it, keeps the window position and
+    ' the label in INIT.lp; the next start reads them with no question.
     <Fact>
     Public Sub ExitSavesEditPositionAndLastLabel()
         Ui.Run(Sub()
                    StartIn("exit")
-                   SeedLabel("終了")
-                   Launch()
-                   With Forms.frmMain
-                       Assert.Equal("終了", RTrim(FMDV.FmNam))
-                       .Left = 123
-                       .LabelRatio = 1.5F
-                       Ui.Answer("Yes")
-                       NoExit(Sub() Menu("終了(&X)"))
-                       Dim back As mdlIni.InitStrct
-                       back.Initialize()
-                       InitRead(InitFile, back)
-                       Assert.Equal("終了", back.FmDataName)
-                       Assert.Equal(123, back.FormPosX(0))
-                   End With
-                   Dim fm As FmDvStrct
-                   FmAllRead(DataPath, FmPrimV, "終了", fm, PRSN)
-                   Assert.Equal(1.5F, fm.LabelRatio)
-                   Forms.frmMain = Nothing
+                   Open("終了")
+                   Forms.frmMain.Left = 123
+                   Forms.frmMain.LabelRatio = 1.5F
+                   Ui.Answer("Yes")
+                   NoExit(Sub() Menu("終了(&X)"))
+                   InitialVarSet()
+                   Assert.Equal(0S, MainPrcs(Forms.frmMain))
+                   Assert.Equal("終了", IT.FmDataName)
+                   Assert.Equal(123, IT.FormPosX(0))
+                   Assert.Equal(0S, FmAllRead(DataPath, FmPrimV, IT.FmDataName, FMDV, PRSN))
+                   Assert.Equal(1.5F, FMDV.LabelRatio)
                End Sub)
     End Sub
 
+    ' J20: an unexpected error in a menu job (the label file cannot be written) saves the edits as
+    ' <name>BAK<MMddHHmm>.lpv before the program ends.
     <Fact>
-    Public Sub ZAfter()
+    Public Sub UnexpectedErrorSavesBakCopy()
         Ui.Run(Sub()
-                   Ui.Answer("OK")
-                   Dim t = Now
-                   MsgBox("after")
-                   Assert.True((Now - t).TotalMilliseconds > 100)
+                   StartIn("errbak")
+                   Open("緊急")
+                   File.Delete(DataPath & "緊急.lpv")
+                   Directory.CreateDirectory(DataPath & "緊急.lpv")
+                   Forms.frmMain.LabelRatio = 2
+                   Ui.Answer("OK", "No")
+                   NoExit(Sub() Menu("ﾃﾞｰﾀの上書き保存(&S)"))
+                   Dim bak = Path.GetFileNameWithoutExtension(Directory.GetFiles(DataPath, "緊急BAK*.lpv").Single())
+                   Assert.Matches("^緊急BAK\d{8}$", bak)
+                   Assert.Equal(0S, FmAllRead(DataPath, FmPrimV, bak, FMDV, PRSN))
+                   Assert.Equal(2.0F, FMDV.LabelRatio)
                End Sub)
     End Sub
 End Class

@@ -1,0 +1,202 @@
+Imports System.IO
+Imports System.Linq
+
+' Jobs 1-5 of issue 10: open, new label, label settings, fields and their arrangement, each from
+' the main window's menu, button or mouse as the user starts it.
+Public Class LabelJobTests
+    ' Saved labels (one text field "A" at 10 mm, 10 mm), the last one named the last one used.
+    Private Shared Sub Seed(ByVal ParamArray names() As String)
+        For Each n In names
+            GetFmNewDt(FMDV)
+            FMDV.FmNam = n
+            FMDV.Lx = 80 + n.Length : FMDV.PPx = FMDV.Lx
+            FMDV.fldQ = 1
+            FMDV.FldDt(0).x = 10 : FMDV.FldDt(0).y = 10
+            PRSN.Initialize()
+            PRSN.PrDt(0) = "A"
+            FmAllWrite(DataPath, FmPrimV, n, FMDV, PRSN)
+            IT.FmDataName = n
+        Next
+        InitWrite(InitFile, IT)
+        Forms.frmMain = Nothing
+        Forms.frmMain.Show()
+    End Sub
+
+    ' The label being edited, as the next command takes it over (ChangeFmPr).
+    Private Shared Function Work() As FmDvStrct
+        ChangeFmPr(FMDV, PRSN)
+        Return FMDV
+    End Function
+
+    Private Shared Sub Menu(ByVal text As String)
+        Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
+    End Sub
+
+    ' Runs acts(i) the i-th time a form that fits comes on screen, as a user working in it.
+    Private Shared Sub WhenShown(Of T As Form)(ByVal fits As Func(Of T, Boolean), ByVal ParamArray acts() As Action(Of T))
+        Dim tm As New Timer With {.Interval = 100}, n = 0, was = False
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso fits(x))
+                                If f IsNot Nothing And Not was Then
+                                    n += 1
+                                    If n = acts.Length Then tm.Stop()
+                                    acts(n - 1)(f)
+                                End If
+                                was = f IsNot Nothing
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ' The mouse or key event c gets from the user (OnMouseDown etc.).
+    Private Shared Sub Raise(ByVal c As Control, ByVal evt As String, ByVal e As EventArgs)
+        c.GetType().GetMethod("On" & evt, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {e})
+    End Sub
+
+    Private Shared Function Mouse(ByVal b As MouseButtons, ByVal clicks As Integer, ByVal x As Single, ByVal y As Single) As MouseEventArgs
+        Return New MouseEventArgs(b, clicks, CInt(x), CInt(y), 0)
+    End Function
+
+    ' J1: ファイルを開く refuses a name over 30 half-width characters and opens the label chosen next.
+    <Fact>
+    Public Sub OpenRefusesLongNameThenLoadsTheChosenLabel()
+        Ui.Run(Sub()
+                   StartIn("open")
+                   Seed("bb", "a")
+                   Dim pick = Sub(f As Form, name As String)
+                                  Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
+                                  all = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(all(k)))
+                                  all(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = name
+                                  all(f).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                              End Sub
+                   WhenShown(Of Form)(Function(f) f.Text = "プリントデータの選択", Sub(f) pick(f, StrDup(31, "x")), Sub(f) pick(f, "bb.lpv"))
+                   Ui.Answer("OK")
+                   Menu("ﾌｧｲﾙを開く(&O)")
+                   Assert.Equal("bb", IT.FmDataName)
+                   Assert.Equal(82.0F, FMDV.Lx)
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
+
+    ' J2: 新規登録 refuses a registered name, then writes the label under a new one at its paper size.
+    <Fact>
+    Public Sub NewLabelRefusesRegisteredNameThenWritesTheNewOne()
+        Ui.Run(Sub()
+                   StartIn("new")
+                   Seed("a")
+                   WhenShown(Of frmLabelStat2)(Function(f) True,
+                                               Sub(f)
+                                                   f.txtLblName.Text = "a"
+                                                   f.cmdEnd.PerformClick()
+                                               End Sub,
+                                               Sub(f)
+                                                   f.txtLblName.Text = "c"
+                                                   f.txtPpSizeX.Text = "60" : f.txtPpSizeY.Text = "30"
+                                                   f.cmdEnd.PerformClick()
+                                               End Sub)
+                   Ui.Answer("再 入 力")
+                   Menu("新規登録(&N)")
+                   Assert.Equal("c", IT.FmDataName)
+                   Dim fm As FmDvStrct
+                   Assert.Equal(CShort(0), FmAllRead(DataPath, FmPrimV, "c", fm, PRSN))
+                   Assert.Equal({60.0F, 30.0F, 0}, {fm.Lx, fm.Ly, fm.fldQ})
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
+
+    ' J3: 設定 refuses a label larger than the paper; then a 2 x 2 sheet with margins and gaps is
+    ' kept under a new name (名称の変更), the old file gone.
+    <Fact>
+    Public Sub SettingsRefuseLabelOverPaperThenRenameKeepsTheLayout()
+        Ui.Run(Sub()
+                   StartIn("settings")
+                   Seed("a")
+                   WhenShown(Of frmLabelStat2)(Function(f) True,
+                                               Sub(f)
+                                                   f.txtSizeX.Text = "120"
+                                                   f.cmdEnd.PerformClick()
+                                               End Sub,
+                                               Sub(f)
+                                                   f.txtPpSizeX.Text = "100" : f.txtPpSizeY.Text = "50"
+                                                   f.txtSizeX.Text = "45" : f.txtSizeY.Text = "22"
+                                                   f.txtLmgn.Text = "5" : f.txtTmgn.Text = "3"
+                                                   f.txtLXq.Text = "2" : f.txtLYq.Text = "2"
+                                                   f.txtLXint.Text = "2" : f.txtLYint.Text = "1"
+                                                   f.txtLblName.Text = "d"
+                                                   f.cmdEnd.PerformClick()
+                                               End Sub)
+                   Ui.Answer("OK", "名称の変更")
+                   Forms.frmMain.cmdStat.PerformClick()
+                   Assert.False(File.Exists(DataPath & "a.lpv"))
+                   Dim fm As FmDvStrct
+                   Assert.Equal(CShort(0), FmAllRead(DataPath, FmPrimV, "d", fm, PRSN))
+                   Assert.Equal({45.0F, 22.0F, 5, 3, 2, 2, 2, 1}, {fm.Lx, fm.Ly, fm.Lmgn, fm.Tmgn, fm.LblXq, fm.LblYq, fm.LxInt, fm.LyInt})
+                   Assert.Equal("d", IT.FmDataName)
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
+
+    ' J4: a right click adds a text field, a double click changes it, 削除 deletes it; at the field
+    ' limit a new one is refused.
+    <Fact>
+    Public Sub FieldAddChangeDeleteAndTheLimit()
+        Ui.Run(Sub()
+                   StartIn("fields")
+                   Seed("a")
+                   Dim pic = Forms.frmMain.picLabel
+                   WhenShown(Of frmSelect)(Function(f) True, Sub(f) f.cmdOK.PerformClick())
+                   WhenShown(Of frmString)(Function(f) True,
+                                           Sub(f)
+                                               f.txtString.Text = "NEW"
+                                               f._cmdSel_0.PerformClick()
+                                           End Sub,
+                                           Sub(f)
+                                               f.txtString.Text = "CHG"
+                                               f._cmdSel_0.PerformClick()
+                                           End Sub,
+                                           Sub(f) f._cmdSel_1.PerformClick())
+                   Ui.Answer("OK", "OK")
+                   Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, 200, 120))
+                   Assert.Equal({2, "NEW"}, {Work().fldQ, PRSN.PrDt(1)})
+                   Raise(pic, "MouseDown", Mouse(MouseButtons.Left, 2, DspFld(1).X + 2, DspFld(1).Y + 2))
+                   Assert.Equal({2, "CHG"}, {Work().fldQ, PRSN.PrDt(1)})
+                   Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, DspFld(1).X + 2, DspFld(1).Y + 2))
+                   Assert.Equal(1, Work().fldQ)
+                   FMDV.fldQ = MaxFldQ
+                   ChangeFmPr2(FMDV, PRSN)
+                   Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, 300, 150))
+                   Assert.Equal(MaxFldQ, Work().fldQ)
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
+
+    ' J5: a drag moves the field, an arrow key nudges it and Ctrl+Z takes the nudge back; zoom
+    ' and scroll go with the field into the saved label.
+    <Fact>
+    Public Sub DragArrowUndoZoomAndScrollAreSaved()
+        Ui.Run(Sub()
+                   StartIn("arrange")
+                   Seed("a")
+                   With Forms.frmMain
+                       Dim x = DspFld(0).X + 2, y = DspFld(0).Y + 2
+                       Raise(.picLabel, "MouseDown", Mouse(MouseButtons.Left, 1, x, y))
+                       Raise(.picLabel, "MouseMove", Mouse(MouseButtons.Left, 0, x + 38, y + 19))
+                       Raise(.picLabel, "MouseUp", Mouse(MouseButtons.Left, 1, x + 38, y + 19))
+                       Dim moved = Work().FldDt(0).x
+                       Raise(.picLabel, "PreviewKeyDown", New PreviewKeyDownEventArgs(Keys.Right))
+                       Assert.True(Work().FldDt(0).x > moved)
+                       Raise(Forms.frmMain, "KeyDown", New KeyEventArgs(Keys.Z Or Keys.Control))
+                       Assert.Equal(moved, Work().FldDt(0).x)
+                       .trbZoom.Value = 30
+                       Raise(.trbZoom, "Scroll", EventArgs.Empty)
+                       .hscPrv.Value = .hscPrv.SmallChange * 3
+                       Menu("ﾃﾞｰﾀの上書き保存(&S)")
+                   End With
+                   Dim fm As FmDvStrct
+                   FmAllRead(DataPath, FmPrimV, "a", fm, PRSN)
+                   Assert.InRange(fm.FldDt(0).x, 19.5F, 20.5F)
+                   Assert.InRange(fm.FldDt(0).y, 14.5F, 15.5F)
+                   Assert.Equal({4.0F, 3}, {fm.LabelRatio, fm.ScrlX})
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
+End Class
