@@ -377,6 +377,7 @@ Partial Friend Class frmMain
         End Select
         xi *= PicZoom
         YI *= PicZoom
+        UndoFM(1)
         If DspFldMove(picLabel, NowFldNm, xi, YI, FldCrsColor, 0) Then
             FldKeyMove = -1                 '移動できない
             Exit Function
@@ -392,7 +393,6 @@ Partial Friend Class frmMain
         FldFrameOn((picLabel), NowFldNm, FldFrmColor)
         VarStrFrameOn()
 
-        UndoFM(1)
         FmChangeF = True
     End Function
 

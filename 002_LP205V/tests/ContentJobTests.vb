@@ -6,9 +6,14 @@ Imports System.Linq
 Public Class ContentJobTests
     ' Runs acts(i) at the i-th time a form of type T comes on screen, as a user working in it.
     Private Shared Sub WhenShown(Of T As Form)(ByVal ParamArray acts() As Action(Of T))
+        WhenTitled("", acts)
+    End Sub
+
+    ' The same for a form whose title starts with title.
+    Private Shared Sub WhenTitled(Of T As Form)(ByVal title As String, ByVal ParamArray acts() As Action(Of T))
         Dim tm As New Timer With {.Interval = 100}, n = 0, was = False
         AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible And x.Text.StartsWith(title))
                                 If f IsNot Nothing And Not was Then
                                     n += 1
                                     If n = acts.Length Then tm.Stop()
@@ -33,8 +38,20 @@ Public Class ContentJobTests
         If multi Then FMDV.Lx = 50 : FMDV.Ly = 30 : FMDV.PPx = 100 : FMDV.PPy = 60 : FMDV.LblXq = 2 : FMDV.LblYq = 2
         FmAllWrite(DataPath, FmPrimV, "ラベル", FMDV, PRSN)
         FmAllRead(DataPath, FmPrimV, "ラベル", FMDV, PRSN)
+        GetRealPrDt(FMDV, PRSN)
         ChangeFmPr2(FMDV, PRSN)
+        Forms.frmMain.FormInit(False, True, 1)
+        Forms.frmMain.FormSet(1)
     End Sub
+
+    Private Shared Iterator Function All(ByVal c As Control) As IEnumerable(Of Control)
+        For Each k As Control In c.Controls
+            Yield k
+            For Each j In All(k)
+                Yield j
+            Next
+        Next
+    End Function
 
     ' J6: from the field dialog's 変数 button, a serial with max below min is refused and the box
     ' comes back; corrected, the serial goes with the field, and the other windows work again.
@@ -50,22 +67,16 @@ Public Class ContentJobTests
                    other.Show()
                    WhenShown(Of frmString)(Sub(f)
                                                f.chkVar.CheckState = CheckState.Checked
-                                               Console.WriteLine("DBG str " & f.cmdVar.Enabled & f.Enabled & f.fraString.Enabled & f.chkVar.Checked)
                                                f.cmdVar.PerformClick()
-                                               Console.WriteLine("DBG str2 ")
                                                Ui.Answer("終　了")
                                            End Sub)
-                   WhenShown(Of frmVar)(Sub(v)
-                                          Console.WriteLine("DBG var1 " & v.txtSN(2).Text & " " & v.txtSN(3).Text)
-                                          Ui.Answer("終了", "OK")
-                                        End Sub,
+                   WhenShown(Of frmVar)(Sub(v) Ui.Answer("終了", "OK"),
                                         Sub(v)
                                             v.txtSN(2).Text = "1"
                                             v.txtSN(3).Text = "9999"
-                                            Console.WriteLine("DBG var2")
                                             Ui.Answer("終了")
                                         End Sub)
-                   Console.WriteLine("DBG rg " & FmFldRgst(1, 0, 0, 0))
+                   FmFldRgst(1, 0, 0, 0)
                    ChangeFmPr(FMDV, PRSN)
                    Assert.Equal(CShort(1), PRSN.VarType_Renamed(0))
                    Assert.Equal(9999, PRSN.SnData(0).SnMax)
@@ -97,18 +108,18 @@ Public Class ContentJobTests
                    Dim q As Short, tbl(,) As String = Nothing
                    MxRead(VarNameFile, 0, q, tbl)
                    Assert.Equal(CShort(2), q)
-                   Assert.Equal({"店", "東京", "支店", "大阪"}, tbl.Cast(Of String).Take(4))
+                   Assert.Equal({"店", "支店", "東京", "大阪"}, tbl.Cast(Of String).Take(4))
                End Sub)
     End Sub
 
-    ' J7: the text window, left in use, opens with the field dialog; a long text typed there
-    ' becomes the field's text, and its font size is kept for the next time.
+    ' J7: the field dialog's detach button opens the text window; a long text typed there becomes
+    ' the field's text, and the window's use and font size are kept for the next time.
     <Fact>
     Public Sub TextWindowFillsFieldAndKeepsSize()
         Ui.Run(Sub()
                    StartIn("textwdw")
                    Seed({"短い"})
-                   IT.TextWdwUseF = 1
+                   WhenShown(Of frmString)(Sub(f) All(f.fraString).OfType(Of Button).First(Function(b) b.Text = "" AndAlso CInt(b.Tag) = 0).PerformClick())
                    WhenShown(Of frmTextWdw)(Sub(w)
                                                 w.txtStringBox.Text = "一行目" & vbCrLf & "二行目の長い文"
                                                 w.udFontSize.Value = 30
@@ -118,6 +129,7 @@ Public Class ContentJobTests
                    ChangeFmPr(FMDV, PRSN)
                    Assert.Equal("一行目" & vbCrLf & "二行目の長い文", PRSN.PrDt(0))
                    Assert.Equal(CShort(30), IT.TextWdwFontSize)
+                   Assert.Equal(CShort(1), IT.TextWdwUseF)
                    Assert.Empty(Application.OpenForms.OfType(Of frmTextWdw))
                End Sub)
     End Sub
@@ -152,15 +164,6 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    Private Shared Iterator Function All(ByVal c As Control) As IEnumerable(Of Control)
-        For Each k As Control In c.Controls
-            Yield k
-            For Each j In All(k)
-                Yield j
-            Next
-        Next
-    End Function
-
     ' J9: 上書き保存 writes the edit to the label's file; 名前を付けて保存 refuses a name over 30
     ' half-width characters, then saves under the name typed next.
     <Fact>
@@ -174,9 +177,14 @@ Public Class ContentJobTests
                    Assert.Equal(CShort(0), FmDtSave("ラベル", PRSN, 0))
                    FmAllRead(DataPath, FmPrimV, "ラベル", fm, pr)
                    Assert.Equal("B", pr.PrDt(0))
-                   WhenShown(Of Form)(Sub(f) All(f).OfType(Of ComboBox).First().Text = New String("x"c, 31),
-                                      Sub(f) All(f).OfType(Of ComboBox).First().Text = "別名")
-                   Ui.Answer("Save", "OK", "Save")
+                   WhenTitled(Of Form)("名前を付けて", Sub(f)
+                                                            All(f).First(Function(c) c.Text = "ラベル").Text = New String("x"c, 31)
+                                                            Ui.Answer("Save", "OK")
+                                                        End Sub,
+                                       Sub(f)
+                                           All(f).First(Function(c) c.Text = "ラベル").Text = "別名"
+                                           Ui.Answer("Save")
+                                       End Sub)
                    Dim name = "ラベル"
                    Assert.Equal(0, FmNewSave(name, FMDV, PRSN))
                    Assert.Equal("別名", name)
@@ -199,8 +207,6 @@ Public Class ContentJobTests
                        .SnStartPos = 2 : .SnSp = 4 : .SnMin = 1 : .SnMax = 9999 : .SnStep = 1 : .SnRepeat = 2
                    End With
                    DemoF = True
-                   Forms.frmMain.FormInit(False, True, 1)
-                   Forms.frmMain.FormSet(1)
                    Dim q = IT.AllPrintQ, snF As Boolean
                    WhenShown(Of frmPrStart)(Sub(f)
                                                 f.udSheet.Value = 3

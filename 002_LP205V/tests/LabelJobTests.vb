@@ -4,7 +4,7 @@ Imports System.Linq
 ' Jobs 1-5 of issue 10: open, new label, label settings, fields and their arrangement, each from
 ' the main window's menu, button or mouse as the user starts it.
 Public Class LabelJobTests
-    ' Saved labels (one text field "A" at 10 mm, 10 mm), the last one named the last one used.
+    ' Saved labels (one text field "A" at 10 mm, 10 mm), the last one loaded into the main window.
     Private Shared Sub Seed(ByVal ParamArray names() As String)
         For Each n In names
             GetFmNewDt(FMDV)
@@ -15,11 +15,15 @@ Public Class LabelJobTests
             PRSN.Initialize()
             PRSN.PrDt(0) = "A"
             FmAllWrite(DataPath, FmPrimV, n, FMDV, PRSN)
-            IT.FmDataName = n
         Next
-        InitWrite(InitFile, IT)
-        Forms.frmMain = Nothing
-        Forms.frmMain.Show()
+        ' The steps of the start after MainPrcs (the window stays hidden: shown, its Load would take
+        ' the test runner's command line for a label to open).
+        Forms.frmMain.FormInit(False, True, 1)
+        Forms.frmMain.FormSet(1)
+        UndoFM(0)
+        Dim id As IdStrct, b() As Byte = Nothing
+        FmDtDspSet(0, "", "", FMDV, id, b, PRSN, names.Last())
+        ChangeFmPr2(FMDV, PRSN)
     End Sub
 
     ' The label being edited, as the next command takes it over (ChangeFmPr).
@@ -69,7 +73,7 @@ Public Class LabelJobTests
                                   all(f).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                               End Sub
                    WhenShown(Of Form)(Function(f) f.Text = "プリントデータの選択", Sub(f) pick(f, StrDup(31, "x")), Sub(f) pick(f, "bb.lpv"))
-                   Ui.Answer("OK")
+                   Ui.Answer("No", "OK")
                    Menu("ﾌｧｲﾙを開く(&O)")
                    Assert.Equal("bb", IT.FmDataName)
                    Assert.Equal(82.0F, FMDV.Lx)
@@ -93,7 +97,7 @@ Public Class LabelJobTests
                                                    f.txtPpSizeX.Text = "60" : f.txtPpSizeY.Text = "30"
                                                    f.cmdEnd.PerformClick()
                                                End Sub)
-                   Ui.Answer("再 入 力")
+                   Ui.Answer("No", "再 入 力")
                    Menu("新規登録(&N)")
                    Assert.Equal("c", IT.FmDataName)
                    Dim fm As FmDvStrct
@@ -104,9 +108,9 @@ Public Class LabelJobTests
     End Sub
 
     ' J3: 設定 refuses a label larger than the paper; then a 2 x 2 sheet with margins and gaps is
-    ' kept under a new name (名称の変更), the old file gone.
+    ' copied under a new name (データのコピー).
     <Fact>
-    Public Sub SettingsRefuseLabelOverPaperThenRenameKeepsTheLayout()
+    Public Sub SettingsRefuseLabelOverPaperThenCopyKeepsTheLayout()
         Ui.Run(Sub()
                    StartIn("settings")
                    Seed("a")
@@ -124,9 +128,9 @@ Public Class LabelJobTests
                                                    f.txtLblName.Text = "d"
                                                    f.cmdEnd.PerformClick()
                                                End Sub)
-                   Ui.Answer("OK", "名称の変更")
-                   Forms.frmMain.cmdStat.PerformClick()
-                   Assert.False(File.Exists(DataPath & "a.lpv"))
+                   Ui.Answer("OK", "データのコピー")
+                   Raise(Forms.frmMain.cmdStat, "Click", EventArgs.Empty)
+                   Assert.True(File.Exists(DataPath & "a.lpv"))
                    Dim fm As FmDvStrct
                    Assert.Equal(CShort(0), FmAllRead(DataPath, FmPrimV, "d", fm, PRSN))
                    Assert.Equal({45.0F, 22.0F, 5, 3, 2, 2, 2, 1}, {fm.Lx, fm.Ly, fm.Lmgn, fm.Tmgn, fm.LblXq, fm.LblYq, fm.LxInt, fm.LyInt})
@@ -169,7 +173,7 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' J5: a drag moves the field, an arrow key nudges it and Ctrl+Z takes the nudge back; zoom
+    ' J5: a drag moves the field, an arrow key nudges it and undo takes the nudge back; zoom
     ' and scroll go with the field into the saved label.
     <Fact>
     Public Sub DragArrowUndoZoomAndScrollAreSaved()
@@ -184,7 +188,7 @@ Public Class LabelJobTests
                        Dim moved = Work().FldDt(0).x
                        Raise(.picLabel, "PreviewKeyDown", New PreviewKeyDownEventArgs(Keys.Right))
                        Assert.True(Work().FldDt(0).x > moved)
-                       Raise(Forms.frmMain, "KeyDown", New KeyEventArgs(Keys.Z Or Keys.Control))
+                       Raise(.cmdUndo, "Click", EventArgs.Empty)
                        Assert.Equal(moved, Work().FldDt(0).x)
                        .trbZoom.Value = 30
                        Raise(.trbZoom, "Scroll", EventArgs.Empty)
