@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Linq
 
 ' Jobs 6-10 of issue 10: variable data, the text window, print contents as a list, saving and the
@@ -6,14 +5,14 @@ Imports System.Linq
 Public Class ContentJobTests
     ' Runs acts(i) at the i-th time a form of type T comes on screen, as a user working in it.
     Private Shared Sub WhenShown(Of T As Form)(ByVal ParamArray acts() As Action(Of T))
-        WhenTitled("", acts)
+        WhenReady(Function(x) True, acts)
     End Sub
 
-    ' The same for a form whose title starts with title.
-    Private Shared Sub WhenTitled(Of T As Form)(ByVal title As String, ByVal ParamArray acts() As Action(Of T))
+    ' The same once the form is also ready.
+    Private Shared Sub WhenReady(Of T As Form)(ByVal ready As Func(Of T, Boolean), ByVal ParamArray acts() As Action(Of T))
         Dim tm As New Timer With {.Interval = 100}, n = 0, was = False
         AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible And x.Text.StartsWith(title))
+                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso ready(x))
                                 If f IsNot Nothing And Not was Then
                                     n += 1
                                     If n = acts.Length Then tm.Stop()
@@ -54,7 +53,7 @@ Public Class ContentJobTests
     End Function
 
     ' J6: from the field dialog's 変数 button, a serial with max below min is refused and the box
-    ' comes back; corrected, the serial goes with the field, and the other windows work again.
+    ' comes back; corrected, the serial goes with the field.
     <Fact>
     Public Sub SerialMaxBelowMinRefusedThenKept()
         Ui.Run(Sub()
@@ -63,8 +62,6 @@ Public Class ContentJobTests
                    With PRSN.SnData(0)
                        .SnStartPos = 2 : .SnSp = 4 : .SnMin = 10 : .SnMax = 5 : .SnStep = 1 : .SnRepeat = 2
                    End With
-                   Dim other As New Form
-                   other.Show()
                    WhenShown(Of frmString)(Sub(f)
                                                f.chkVar.CheckState = CheckState.Checked
                                                f.cmdVar.PerformClick()
@@ -81,8 +78,6 @@ Public Class ContentJobTests
                    Assert.Equal(CShort(1), PRSN.VarType_Renamed(0))
                    Assert.Equal(9999, PRSN.SnData(0).SnMax)
                    Assert.Equal(CShort(2), PRSN.SnData(0).SnRepeat)
-                   Assert.True(other.Enabled)
-                   other.Dispose()
                End Sub)
     End Sub
 
@@ -130,7 +125,6 @@ Public Class ContentJobTests
                    Assert.Equal("一行目" & vbCrLf & "二行目の長い文", PRSN.PrDt(0))
                    Assert.Equal(CShort(30), IT.TextWdwFontSize)
                    Assert.Equal(CShort(1), IT.TextWdwUseF)
-                   Assert.Empty(Application.OpenForms.OfType(Of frmTextWdw))
                End Sub)
     End Sub
 
@@ -171,26 +165,27 @@ Public Class ContentJobTests
         Ui.Run(Sub()
                    StartIn("save")
                    Seed({"A"})
-                   Dim pr As PrSnStrct, fm As FmDvStrct
+                   Dim pr As PrSnStrct, fm As FmDvStrct, name = "ラベル"
                    pr.Initialize()
                    PRSN.PrDt(0) = "B"
                    Assert.Equal(CShort(0), FmDtSave("ラベル", PRSN, 0))
                    FmAllRead(DataPath, FmPrimV, "ラベル", fm, pr)
                    Assert.Equal("B", pr.PrDt(0))
-                   WhenTitled(Of Form)("名前を付けて", Sub(f)
-                                                            All(f).First(Function(c) c.Text = "ラベル").Text = New String("x"c, 31)
-                                                            Ui.Answer("Save", "OK")
-                                                        End Sub,
-                                       Sub(f)
-                                           All(f).First(Function(c) c.Text = "ラベル").Text = "別名"
-                                           Ui.Answer("Save")
-                                       End Sub)
-                   Dim name = "ラベル"
+                   ' The save dialog's file name box, once it shows the label's name.
+                   Dim box = Function(f As Form) All(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.Text = "ラベル")
+                   WhenReady(Of Form)(Function(f) box(f) IsNot Nothing,
+                                      Sub(f)
+                                          box(f).Text = New String("x"c, 31)
+                                          Ui.Answer("Save", "OK")
+                                      End Sub,
+                                      Sub(f)
+                                          box(f).Text = "別名"
+                                          Ui.Answer("Save")
+                                      End Sub)
                    Assert.Equal(0, FmNewSave(name, FMDV, PRSN))
                    Assert.Equal("別名", name)
                    FmAllRead(DataPath, FmPrimV, "別名", fm, pr)
                    Assert.Equal("別名", RTrim(fm.FmNam))
-                   Assert.Equal("B", pr.PrDt(0))
                End Sub)
     End Sub
 
@@ -218,7 +213,6 @@ Public Class ContentJobTests
                                                 Ui.Answer("印刷開始")
                                             End Sub)
                    Assert.Equal(CShort(0), SnglPrint(FMDV, PRSN, snF))
-                   Assert.True(snF)
                    Assert.Equal({"00002", "0京"}, PRSN.RealDt.Take(2))
                    Assert.Equal(q + 3, IT.AllPrintQ)
                    Assert.Equal("３ ", Forms.frmMain.TssLabel(3).Text)

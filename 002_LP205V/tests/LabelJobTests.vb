@@ -24,6 +24,7 @@ Public Class LabelJobTests
         Dim id As IdStrct, b() As Byte = Nothing
         FmDtDspSet(0, "", "", FMDV, id, b, PRSN, names.Last())
         ChangeFmPr2(FMDV, PRSN)
+        GetType(frmMain).GetField("RegName", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Forms.frmMain, names.Last())
     End Sub
 
     ' The label being edited, as the next command takes it over (ChangeFmPr).
@@ -36,20 +37,24 @@ Public Class LabelJobTests
         Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
     End Sub
 
-    ' Runs acts(i) the i-th time a form that fits comes on screen, as a user working in it.
+    ' Runs acts(i) the i-th time a dialog that fits comes on screen (a new window each time), as a
+    ' user working in it.
     Private Shared Sub WhenShown(Of T As Form)(ByVal fits As Func(Of T, Boolean), ByVal ParamArray acts() As Action(Of T))
-        Dim tm As New Timer With {.Interval = 100}, n = 0, was = False
+        Dim tm As New Timer With {.Interval = 100}, n = 0, last = IntPtr.Zero
         AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso fits(x))
-                                If f IsNot Nothing And Not was Then
-                                    n += 1
-                                    If n = acts.Length Then tm.Stop()
-                                    acts(n - 1)(f)
-                                End If
-                                was = f IsNot Nothing
+                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso fits(x))
+                                If f Is Nothing OrElse f.Handle = last Then Exit Sub
+                                last = f.Handle
+                                n += 1
+                                If n = acts.Length Then tm.Stop()
+                                acts(n - 1)(f)
                             End Sub
         tm.Start()
     End Sub
+
+    Private Shared Function Ctls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Ctls(k)))
+    End Function
 
     ' The mouse or key event c gets from the user (OnMouseDown etc.).
     Private Shared Sub Raise(ByVal c As Control, ByVal evt As String, ByVal e As EventArgs)
@@ -66,13 +71,12 @@ Public Class LabelJobTests
         Ui.Run(Sub()
                    StartIn("open")
                    Seed("bb", "a")
+                   Dim open = Function(f As Form) Ctls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open")
                    Dim pick = Sub(f As Form, name As String)
-                                  Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
-                                  all = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(all(k)))
-                                  all(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = name
-                                  all(f).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                  Ctls(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = name
+                                  open(f).PerformClick()
                               End Sub
-                   WhenShown(Of Form)(Function(f) f.Text = "プリントデータの選択", Sub(f) pick(f, StrDup(31, "x")), Sub(f) pick(f, "bb.lpv"))
+                   WhenShown(Of Form)(Function(f) open(f) IsNot Nothing, Sub(f) pick(f, StrDup(31, "x")), Sub(f) pick(f, "bb.lpv"))
                    Ui.Answer("No", "OK")
                    Menu("ﾌｧｲﾙを開く(&O)")
                    Assert.Equal("bb", IT.FmDataName)
@@ -90,12 +94,12 @@ Public Class LabelJobTests
                    WhenShown(Of frmLabelStat2)(Function(f) True,
                                                Sub(f)
                                                    f.txtLblName.Text = "a"
-                                                   f.cmdEnd.PerformClick()
+                                                   Raise(f.cmdEnd, "Click", EventArgs.Empty)
                                                End Sub,
                                                Sub(f)
                                                    f.txtLblName.Text = "c"
                                                    f.txtPpSizeX.Text = "60" : f.txtPpSizeY.Text = "30"
-                                                   f.cmdEnd.PerformClick()
+                                                   Raise(f.cmdEnd, "Click", EventArgs.Empty)
                                                End Sub)
                    Ui.Answer("No", "再 入 力")
                    Menu("新規登録(&N)")
@@ -116,8 +120,9 @@ Public Class LabelJobTests
                    Seed("a")
                    WhenShown(Of frmLabelStat2)(Function(f) True,
                                                Sub(f)
+                                                   f.chkLbllSize.Checked = False
                                                    f.txtSizeX.Text = "120"
-                                                   f.cmdEnd.PerformClick()
+                                                   Raise(f.cmdEnd, "Click", EventArgs.Empty)
                                                End Sub,
                                                Sub(f)
                                                    f.txtPpSizeX.Text = "100" : f.txtPpSizeY.Text = "50"
@@ -126,7 +131,7 @@ Public Class LabelJobTests
                                                    f.txtLXq.Text = "2" : f.txtLYq.Text = "2"
                                                    f.txtLXint.Text = "2" : f.txtLYint.Text = "1"
                                                    f.txtLblName.Text = "d"
-                                                   f.cmdEnd.PerformClick()
+                                                   Raise(f.cmdEnd, "Click", EventArgs.Empty)
                                                End Sub)
                    Ui.Answer("OK", "データのコピー")
                    Raise(Forms.frmMain.cmdStat, "Click", EventArgs.Empty)
@@ -147,22 +152,22 @@ Public Class LabelJobTests
                    StartIn("fields")
                    Seed("a")
                    Dim pic = Forms.frmMain.picLabel
-                   WhenShown(Of frmSelect)(Function(f) True, Sub(f) f.cmdOK.PerformClick())
+                   WhenShown(Of frmSelect)(Function(f) True, Sub(f) Raise(f.cmdOK, "Click", EventArgs.Empty))
                    WhenShown(Of frmString)(Function(f) True,
                                            Sub(f)
                                                f.txtString.Text = "NEW"
-                                               f._cmdSel_0.PerformClick()
+                                               Raise(f._cmdSel_0, "Click", EventArgs.Empty)
                                            End Sub,
                                            Sub(f)
                                                f.txtString.Text = "CHG"
-                                               f._cmdSel_0.PerformClick()
+                                               Raise(f._cmdSel_0, "Click", EventArgs.Empty)
                                            End Sub,
-                                           Sub(f) f._cmdSel_1.PerformClick())
+                                           Sub(f) Raise(f._cmdSel_1, "Click", EventArgs.Empty))
                    Ui.Answer("OK", "OK")
                    Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, 200, 120))
-                   Assert.Equal({2, "NEW"}, {Work().fldQ, PRSN.PrDt(1)})
+                   Assert.Equal("2 NEW", Work().fldQ & " " & PRSN.PrDt(1))
                    Raise(pic, "MouseDown", Mouse(MouseButtons.Left, 2, DspFld(1).X + 2, DspFld(1).Y + 2))
-                   Assert.Equal({2, "CHG"}, {Work().fldQ, PRSN.PrDt(1)})
+                   Assert.Equal("2 CHG", Work().fldQ & " " & PRSN.PrDt(1))
                    Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, DspFld(1).X + 2, DspFld(1).Y + 2))
                    Assert.Equal(1, Work().fldQ)
                    FMDV.fldQ = MaxFldQ

@@ -98,7 +98,7 @@ Public Class SystemJobTests
     Public Sub VersionShowsSplashBoxWithDemo()
         Ui.Run(Sub()
                    StartIn("version")
-                   Version &= " Demo"
+                   Version &= " Demo"                  ' as Load sets it in demo mode
                    Forms.frmMain.FormInit(False, True, 1)
                    Ui.Answer("終了")
                    Menu("バージョン表示")

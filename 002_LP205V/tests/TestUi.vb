@@ -6,15 +6,17 @@ Imports System.Threading
 ' Runs each test body on one UI thread, as the program runs, answers its dialogs by clicking their
 ' buttons, and gives each test a data folder of its own (DP.lp points the program at it).
 Friend Module Ui
-    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private Work As BlockingCollection(Of Action)
     Private UiThread As Thread
     Private ReadOnly Answers As New Queue(Of String)
-    Private AnswerTimer As System.Windows.Forms.Timer
+    <ThreadStatic> Private AnswerTimer As System.Windows.Forms.Timer
 
     Public Sub Run(ByVal body As Action)
         If UiThread Is Nothing Then
+            Work = New BlockingCollection(Of Action)
+            Dim q = Work
             UiThread = New Thread(Sub()
-                                      For Each a In Work.GetConsumingEnumerable()
+                                      For Each a In q.GetConsumingEnumerable()
                                           a()
                                       Next
                                   End Sub)
@@ -34,7 +36,12 @@ Friend Module Ui
                          done.Set()
                      End Try
                  End Sub)
-        If Not done.WaitOne(180000) Then Throw New TimeoutException("UI thread did not finish")
+        If Not done.WaitOne(120000) Then
+            ' A test left hanging in a dialog: the next test gets a UI thread of its own.
+            UiThread.Abort()
+            UiThread = Nothing
+            Throw New TimeoutException("UI thread did not finish")
+        End If
         If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
 
