@@ -191,7 +191,7 @@ Friend Class frmSelect
 		CenteringCtrl(cmdOK, wp3)
 		With cmdOK
 			SetDefaultButton(cmdOK, 2)
-			.Height = 23
+			.Height = 25
 			.Width = 60
 			.Visible = True
 			.Top = wp2
@@ -200,7 +200,7 @@ Friend Class frmSelect
 		With cmdCancel
 			.Visible = True
 			SetDefaultButton(cmdCancel, 2)
-			.Height = 23
+			.Height = 25
 			.Width = 60
 			.Top = wp2
 		End With
@@ -208,7 +208,7 @@ Friend Class frmSelect
 			With cmdHelp
 				.Visible = True
 				SetDefaultButton(cmdHelp, 2)
-				.Height = 23
+				.Height = 25
 				.Width = 60
 				.Top = wp2
 				.Left = cmdOK.Left + cmdOK.Width + HelpPos
@@ -225,9 +225,9 @@ Friend Class frmSelect
 		
 		'ウィンドウ高さ再計算
 		GetWinSize(iwy, iwx, iwt)
-		' Button top, plus 23 for the button height, plus a FontH bottom margin, plus the window
-		' metrics.
-		Me.Height = wp2 + 23 + FontH + iwy + iwt * 2
+		' Button top, plus 25 for the button height (Mono draws no caption on a lower one), plus a
+		' FontH bottom margin, plus the window metrics.
+		Me.Height = wp2 + 25 + FontH + iwy + iwt * 2
 	End Sub
 	
 	Private Sub SetCtrlFont()
