@@ -16,8 +16,10 @@ Public Class LabelJobTests
             PRSN.PrDt(0) = "A"
             FmAllWrite(DataPath, FmPrimV, n, FMDV, PRSN)
         Next
-        ' The steps of the start after MainPrcs (the window stays hidden: shown, its Load would take
-        ' the test runner's command line for a label to open).
+        ' The steps of the start after MainPrcs on a new main window, left hidden (shown, its Load
+        ' would take the test runner's command line for a label to open). Its kept zoom is left
+        ' unset, so File menu commands first ask to save (answered No).
+        Forms.frmMain = Nothing
         Forms.frmMain.FormInit(False, True, 1)
         Forms.frmMain.FormSet(1)
         UndoFM(0)
