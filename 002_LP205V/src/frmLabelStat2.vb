@@ -880,8 +880,7 @@ Friend Class frmLabelStat2
     Private Sub txtBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                     Handles txtLblName.TextChanged, txtTmgn.TextChanged, txtLmgn.TextChanged _
                                     , txtLYq.TextChanged, txtLXq.TextChanged, txtLYint.TextChanged, txtLXint.TextChanged _
-                                    , txtSizeY.TextChanged, txtSizeX.TextChanged, txtPpSizeX.TextChanged, txtPpSizeY.TextChanged _
-                                    , txtLYq.TextChanged, txtLXq.TextChanged
+                                    , txtSizeY.TextChanged, txtSizeX.TextChanged, txtPpSizeX.TextChanged, txtPpSizeY.TextChanged
         ' Text filled in while the box is hidden does not count as a user change, so Cancel will
         ' not ask for confirmation because of it.
         If sender.visible = False Then Exit Sub
@@ -920,8 +919,7 @@ Friend Class frmLabelStat2
     Private Sub TextBox_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                         Handles txtLmgn.Leave, txtTmgn.Leave _
                                         , txtLXq.Leave, txtLYq.Leave, txtLXint.Leave, txtLYint.Leave _
-                                        , txtPpSizeX.Leave, txtPpSizeY.Leave _
-                                        , txtLXq.Leave, txtLYq.Leave
+                                        , txtPpSizeX.Leave, txtPpSizeY.Leave
         If Not Me.ActiveControl.CausesValidation Then Exit Sub
         PageLayOutOn()
     End Sub
