@@ -35,10 +35,6 @@ Public Class LabelJobTests
         Return FMDV
     End Function
 
-    Private Shared Sub Menu(ByVal text As String)
-        Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
-    End Sub
-
     ' Runs acts(i) the i-th time a dialog that fits comes on screen (a new window each time), as a
     ' user working in it.
     Private Shared Sub WhenShown(Of T As Form)(ByVal fits As Func(Of T, Boolean), ByVal ParamArray acts() As Action(Of T))

@@ -17,11 +17,6 @@ Public Class SystemJobTests
         GetType(frmMain).GetField("RegName", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Forms.frmMain, name)
     End Sub
 
-    ' Clicks the item of the main window's menu bar that has this text.
-    Private Shared Sub Menu(ByVal text As String)
-        Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
-    End Sub
-
     ' Runs body with Application.Exit (the end of AllEndPrcs) refused by the open forms, so the
     ' test process goes on.
     Private Shared Sub NoExit(ByVal body As Action)
@@ -35,25 +30,6 @@ Public Class SystemJobTests
         End Using
     End Sub
 
-    ' Like Ui.Answer, but each press comes from a timer of its own, so that a dialog opened by a
-    ' pressed button is answered too (a timer does not tick again while its own click runs).
-    Private Shared Sub Press(ByVal ParamArray captions() As String)
-        If captions.Length = 0 Then Exit Sub
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               Dim b = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Enabled).SelectMany(AddressOf Buttons).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = captions(0))
-                               If b Is Nothing Then Exit Sub
-                               t.Dispose()
-                               Press(captions.Skip(1).ToArray())
-                               b.PerformClick()
-                           End Sub
-        t.Start()
-    End Sub
-
-    Private Shared Function Buttons(ByVal c As Control) As IEnumerable(Of Button)
-        Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(AddressOf Buttons))
-    End Function
-
     ' J16: a CSV of more rows than the book holds opens cut to 1000 rows (the last one blank),
     ' with the marks as codes; the first row is deleted and the rest saved back as CSV, without
     ' the blank row at the end.
@@ -64,7 +40,7 @@ Public Class SystemJobTests
                    IT.AdrsPathName = DataPath & "adrs.csv"
                    File.WriteAllText(IT.AdrsPathName, "山田,様,,,,100-0001,東京" & vbCrLf & "鈴木,ちゃん,部長,,,100-0002,大阪" & vbCrLf &
                                      String.Join(vbCrLf, Enumerable.Range(3, 997).Select(Function(i) "x" & i)) & vbCrLf & vbCrLf & "x1001", SJIS)
-                   Press("削　除", "は  い", "登　録", "Save")
+                   Ui.Answer("削　除", "は  い", "登　録", "Save")
                    AdrsRgst()
                    Dim back = File.ReadAllLines(IT.AdrsPathName, SJIS)
                    Assert.Equal(998, back.Length)

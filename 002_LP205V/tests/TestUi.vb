@@ -1,5 +1,6 @@
 Imports System.Collections.Concurrent
 Imports System.IO
+Imports System.Linq
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
 
@@ -64,6 +65,11 @@ Friend Module Ui
                 Dim b = FindButton(f, Answers.Peek())
                 If b IsNot Nothing Then
                     Answers.Dequeue()
+                    ' The rest go to a new timer: this one does not tick again while the click it
+                    ' makes runs, and that click may open the next dialog.
+                    AnswerTimer.Dispose()
+                    AnswerTimer = Nothing
+                    Answer()
                     b.PerformClick()
                     Exit Sub
                 End If
@@ -79,6 +85,11 @@ Friend Module Ui
         Next
         Return Nothing
     End Function
+
+    ' Clicks the item of the main window's menu bar that has this text.
+    Public Sub Menu(ByVal text As String)
+        Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
+    End Sub
 
     ' A new, empty data folder for the program, chosen through DP.lp as the program reads it.
     Public Function FreshDataPath(ByVal name As String) As String
