@@ -384,7 +384,7 @@ Module mdlDvPr
         If vt Then fnm = fnm.Substring(1)
         ' Widths are measured at 100 units and scaled: tiny sizes would be rounded.
         Using f As New Font(fnm, em, fs, GraphicsUnit.World), mf As New Font(fnm, 100, fs, GraphicsUnit.World),
-              br As New SolidBrush(col), sf As New StringFormat(StringFormat.GenericTypographic), mg As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+              br As New SolidBrush(col), sf As New StringFormat(StringFormat.GenericTypographic), bm As New Bitmap(1, 1), mg As Graphics = Graphics.FromImage(bm)
             sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
             With f.FontFamily                                 '行の高さ = ﾌｫﾝﾄのｾﾙ高さ
                 ch = em * (.GetCellAscent(fs) + .GetCellDescent(fs)) / .GetEmHeight(fs)

@@ -205,17 +205,7 @@ Module mdlID
 
     ' Name as stored: Shift-JIS, cut to NamLen bytes on a whole character, blank-padded.
     Private Function NameBytes(ByRef ID As IdStrct, ByVal Name As String) As Byte()
-        Dim s As String = ""
-        Dim b() As Byte
-        Dim Nam(ID.NamLen - 1) As Byte
-        For Each c As Char In (Name & "").TrimEnd(" "c, ChrW(0))
-            If SJis.GetByteCount(s & c) > ID.NamLen Then Exit For
-            s = s & c
-        Next
-        b = SJis.GetBytes(s)
-        For i As Integer = 0 To ID.NamLen - 1
-            If i < b.Length Then Nam(i) = b(i) Else Nam(i) = &H20
-        Next
-        Return Nam
+        Dim s As String = LeftAsc(RtrimNull(Name), ID.NamLen)
+        Return SJis.GetBytes(s & Space(ID.NamLen - LenAsc(s)))
     End Function
 End Module
