@@ -512,6 +512,8 @@ Module mdlDvPr
         Dim g As Graphics = e.Graphics
         Dim c, r As Integer
         Dim st As Drawing2D.GraphicsState
+        ' Mono hands every page of a document the same Graphics: each page starts from its state.
+        Dim st0 As Drawing2D.GraphicsState = g.Save()
         g.PageUnit = GraphicsUnit.Display
         g.ScaleTransform(100 / 25.4F, 100 / 25.4F)           '1/100ｲﾝﾁ → mm
         If PrFM.Drct = 1 Then
@@ -523,6 +525,7 @@ Module mdlDvPr
             DrawLabel(g, PrFM, PrDt, False)
             PrCnt += 1
             e.HasMorePages = PrCnt < PrSheet And Not PrStopF
+            g.Restore(st0)
             Exit Sub
         End If
         For n As Integer = PrPos - 1 To PrPos + PrSheet - 2
@@ -538,6 +541,7 @@ Module mdlDvPr
             If RoNext IsNot Nothing Then RoPrintQ += 1 : RoNext(RoPrintQ, PrFM, PrDt)
             If PrStopF Then Exit For
         Next
+        g.Restore(st0)
     End Sub
 #End Region
 

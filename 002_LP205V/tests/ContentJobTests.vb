@@ -201,7 +201,6 @@ Public Class ContentJobTests
                    With PRSN.SnData(0)
                        .SnStartPos = 2 : .SnSp = 4 : .SnMin = 1 : .SnMax = 9999 : .SnStep = 1 : .SnRepeat = 2
                    End With
-                   DemoF = True
                    Dim q = IT.AllPrintQ, snF As Boolean
                    WhenShown(Of frmPrStart)(Sub(f)
                                                 f.udSheet.Value = 3

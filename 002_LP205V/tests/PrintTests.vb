@@ -114,6 +114,42 @@ Public Class PrintTests
                End Sub)
     End Sub
 
+    ' The PDF that print makes in the cups-pdf queue's folder (Out in its settings, ${HOME} being
+    ' the printing user's home in the user database): the queue is let run empty first, and the
+    ' file taken is the one that was not there before.
+    Private Shared Function PrintedPdf(ByVal print As Action) As String
+        Dim home = File.ReadLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(u) u(0) = Environment.UserName)(5)
+        Dim dir = File.ReadLines("/etc/cups/cups-pdf.conf").Last(Function(l) l.StartsWith("Out ")).Substring(4).Trim().Replace("${HOME}", home)
+        Dim idle = Function()
+                       Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("lpstat", "-o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                       Dim jobs = p.StandardOutput.ReadToEnd()
+                       p.WaitForExit()
+                       Return jobs.Trim() = ""
+                   End Function
+        Dim before() As String = Nothing
+        For n = 1 To 120
+            If idle() Then before = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.pdf"), {}) : Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        print()
+        For n = 1 To 120
+            Threading.Thread.Sleep(500)
+            If Not idle() Then Continue For
+            Dim made = IO.Directory.GetFiles(dir, "*.pdf").Except(before).ToArray()
+            If made.Length > 0 Then Return made.Single()
+        Next
+        Throw New TimeoutException("no PDF from the print")
+    End Function
+
+    ' The pages of a PDF as ghostscript draws them, in grey at 50 dpi, one PNG file each.
+    Private Shared Function Pages(ByVal pdf As String) As Byte()()
+        Dim dir = Path.Combine(Path.GetTempPath(), "lp205v-tests", "pages")
+        If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        IO.Directory.CreateDirectory(dir)
+        Diagnostics.Process.Start("gs", $"-q -dNOPAUSE -dBATCH -sDEVICE=pnggray -r50 -sOutputFile={dir}/p%03d.png ""{pdf}""").WaitForExit()
+        Return IO.Directory.GetFiles(dir).OrderBy(Function(f) f).Select(Function(f) File.ReadAllBytes(f)).ToArray()
+    End Function
+
     ' Also the barcode label printed: its JAN and QR code reach the PDF as pictures.
     <Fact>
     Public Sub SheetPrintOfTwoLabelsIsOnePdfPage()
@@ -122,21 +158,34 @@ Public Class PrintTests
                    Dim pr As PrSnStrct
                    Dim fm = MakeLabel(True, pr)
                    fm.PPx = 210 : fm.PPy = 60 : fm.LblXq = 2 : fm.LxInt = 5 : fm.Lmgn = 2.5 : fm.Tmgn = 5
-                   DemoF = False
                    Forms.frmMain.FormInit(False, True, 1)     'StartPrcs' steps after MainPrcs
                    Forms.frmMain.FormSet(1)
-                   Dim t0 = Date.Now.AddSeconds(-1), snF As Boolean, pdf As FileInfo = Nothing
-                   Assert.Equal(CShort(2), SheetPrint(fm, pr, 2, 0, snF, 1))
-                   For n = 1 To 60
-                       Threading.Thread.Sleep(500)
-                       pdf = New DirectoryInfo("/root/PDF").GetFiles("*.pdf").FirstOrDefault(Function(f) f.LastWriteTime > t0)
-                       If pdf IsNot Nothing Then Exit For
-                   Next
-                   Threading.Thread.Sleep(1000)
-                   Dim s = File.ReadAllText(pdf.FullName, Text.Encoding.GetEncoding(28591))
+                   Dim snF As Boolean
+                   Dim pdf = PrintedPdf(Sub() Assert.Equal(CShort(2), SheetPrint(fm, pr, 2, 0, snF, 1)))
+                   Dim s = File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
                    Assert.Equal(1, Regex.Matches(s, "/Type\s*/Page(?!s)").Count)
                    ' The JAN and the QR code, one picture each for both labels (the small image goes inline).
                    Assert.Equal(2, Regex.Matches(s, "/Subtype\s*/Image").Count)
+               End Sub)
+    End Sub
+
+    ' J12: 2 sheets of a label without a serial are one print of 2 pages; the second page is
+    ' drawn as the first.
+    <Fact>
+    Public Sub TwoSheetsOfOneLabelAreTwoSamePages()
+        Ui.Run(Sub()
+                   StartIn("prpages")
+                   Dim pr As PrSnStrct
+                   Dim fm = MakeLabel(True, pr)
+                   Forms.frmMain.FormInit(False, True, 1)
+                   Forms.frmMain.FormSet(1)
+                   Dim snF As Boolean
+                   Dim pg = Pages(PrintedPdf(Sub() Assert.Equal(CShort(2), SheetPrint(fm, pr, 2, 0, snF, 1))))
+                   Assert.Equal(2, pg.Length)
+                   Using b As New Bitmap(New MemoryStream(pg(0)))
+                       Assert.True(Enumerable.Range(0, b.Width * b.Height).Count(Function(i) b.GetPixel(i Mod b.Width, i \ b.Width).R < 128) > 500)
+                   End Using
+                   Assert.True(pg(0).SequenceEqual(pg(1)), "page 2 is not drawn as page 1")
                End Sub)
     End Sub
 End Class

@@ -23,7 +23,6 @@ Public Class SettingJobTests
                    Forms.frmMain.FormSet(1)
                    Dim csv = DataPath & "adrs.csv"
                    File.WriteAllText(csv, "山田,様" & vbCrLf & "鈴木,殿" & vbCrLf, Text.Encoding.GetEncoding(932))
-                   DemoF = False
                    GetFmNewDt(FMDV)
                    FMDV.fldQ = 1
                    PRSN.Initialize()
@@ -37,7 +36,7 @@ Public Class SettingJobTests
                    Dim q = IT.AllPrintQ
                    Ui.Answer("印刷開始", "OK")
                    Assert.Equal(CShort(-1), FilePrint(FMDV, PRSN, False))
-                   Assert.Equal("殿 鈴木", PRSN.RealDt(0))
+                   Assert.Equal("0 鈴木", PRSN.RealDt(0))      'demo mode: the first character is "0"
                    Assert.Equal(q + 4, IT.AllPrintQ)
                End Sub)
     End Sub

@@ -102,10 +102,12 @@ Friend Module Ui
     End Function
 
     ' The program's start path up to its settings (frmMain_Load's InitialVarSet and MainPrcs), in
-    ' a fresh data folder; the first-run question is answered OK.
+    ' a fresh data folder; the first-run question is answered OK. Demo mode stays as the start
+    ' leaves it: the user check (frmUsr) answers demo mode.
     Public Function StartIn(ByVal name As String) As String
         Dim dp = FreshDataPath(name)
         InitialVarSet()
+        DemoF = True
         Answer("OK")
         Assert.Equal(CShort(0), MainPrcs(Forms.frmMain))
         Return DataPath
