@@ -250,13 +250,13 @@ Friend Class frmFM
 				Left_Renamed = Left_Renamed + .Columns(j).Width
 			Next j
 			
-			varn = .CurrentCell.Value
+			varn = .Item(ColumnIndex - 1, RowIndex).Value
 			Call SetVarBox(varn, Left_Renamed, Top)
 			'可変子でデータを登録する
 			VarF = VarRgst(varn)
 			
 			'varrgstでchngfがたつ！
-			.CurrentCell.Value = varn
+			.Item(ColumnIndex - 1, RowIndex).Value = varn
 			' The flag is restored from VarRgst's result, not from the value saved before.
 			Call VarFlagOnOff(DataY, VarF)
 			SetCellBackColor(FmGrid, ColumnIndex, RowIndex, SelCellColor, False)

@@ -189,6 +189,43 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
+    ' J8: a click on a serial field's 変数 column opens the variable dialog on the field's text;
+    ' the text it gives back goes into the field's contents, and the column keeps its name.
+    <Fact>
+    Public Sub ContentsListVariableColumnEditsTheFieldsText()
+        Ui.Run(Sub()
+                   StartIn("contentvar")
+                   Seed({"SN-0001", "東京"})
+                   PRSN.VarType_Renamed(0) = 1
+                   With PRSN.SnData(0)
+                       .SnStartPos = 4 : .SnSp = 4 : .SnMin = 1 : .SnMax = 9999 : .SnStep = 1 : .SnRepeat = 1
+                   End With
+                   Dim shown = "", cells() As Object = Nothing
+                   WhenShown(Of frmVar)(Sub(v)
+                                            shown = v.txtString.Text
+                                            v.txtString.Text = "SN-0100"
+                                            Ui.Answer("終了")
+                                        End Sub)
+                   WhenShown(Of frmFM)(Sub(f)
+                                           With f.FmGrid
+                                               Dim r = .GetCellDisplayRectangle(.ColumnCount - 1, 0, False)
+                                               GetType(DataGridView).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                                   Invoke(f.FmGrid, {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+                                               cells = {.Item(1, 0).Value, .Item(2, 0).Value}
+                                           End With
+                                           f.cmdFmSel2(FmSelEnd).PerformClick()
+                                       End Sub)
+                   PrRgstB(PrFile, New mdlID.IdStrct, Nothing, FmFile, FMDV, FMID, Fmbfr, 0, "ラベル", PRSN, 1, 0, 1)
+                   Assert.Equal("SN-0001", shown)
+                   Assert.Equal({"SN-0100", "連番"}, cells.Select(Function(c) RTrim(c)))
+                   Dim pr As PrSnStrct, fm As FmDvStrct
+                   pr.Initialize()
+                   FmAllRead(DataPath, FmPrimV, "ラベル", fm, pr)
+                   Assert.Equal({"SN-0100", "東京"}, pr.PrDt.Take(2))
+                   Assert.Equal(CShort(1), pr.VarType_Renamed(0))
+               End Sub)
+    End Sub
+
     ' J10: 印刷 on a 2 x 2 sheet refuses start position 5, then prints 3 labels from position 2:
     ' in demo mode every field starts with "0", the serial advances after its repeat of 2, and
     ' the status bar counts the labels.
