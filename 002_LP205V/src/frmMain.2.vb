@@ -65,6 +65,8 @@ Partial Friend Class frmMain
             KpScrlY = Me.vscPrv.Value
             FmChangeF = True
         End If
+        ' WkFm keeps the view too: ChangeFmPr hands it back to FMDV at the next field change.
+        If FmChangeF = True Then ChangeFmPr2(FMDV, PRSN)
 
         If FmChangeF = True Then
 
@@ -661,6 +663,7 @@ ErrorHandler:
         KpControl = c
     End Sub
     Public Sub RetFocus()
+        picLabel.Focus()
     End Sub
 
     Private Sub frmMain_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated

@@ -72,6 +72,7 @@ Partial Friend Class frmMain
 		cmdFldALL.Visible = True
         cmdUndo.Visible = True
         cmdRedo.Visible = True
+        tlsSel.Visible = TlbSetFlag
 
 		lblWork.Visible = False
 		lblWork2.Visible = False

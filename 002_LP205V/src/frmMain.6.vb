@@ -242,6 +242,8 @@ ERROR_HANDLER:
 
         'Shiftは無効！
         vKeyCode = e.KeyCode
+        ' The arrow keys stay with the label (not the dialog's navigation), so each press moves the field.
+        If e.KeyCode >= Keys.Left And e.KeyCode <= Keys.Down Then e.IsInputKey = True
         If (FldKeyMove(vKeyCode) = 0) Then
 
         End If

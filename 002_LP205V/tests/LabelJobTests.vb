@@ -206,4 +206,37 @@ Public Class LabelJobTests
                    Forms.frmMain = Nothing
                End Sub)
     End Sub
+
+    ' J5: on screen, each arrow press reaches the label as the focused control and moves the
+    ' field a step; a zoom saved once stays in the file when the moved field is saved again.
+    <Fact>
+    Public Sub ArrowPressesEachMoveAndTheSavedZoomStays()
+        Ui.Run(Sub()
+                   StartIn("keys")
+                   Seed("a")
+                   ShowMain()
+                   With Forms.frmMain
+                       .trbZoom.Value = 5
+                       Raise(.trbZoom, "Scroll", EventArgs.Empty)
+                       Menu("ﾃﾞｰﾀの上書き保存(&S)")
+                       Dim x = DspFld(0).X + 2, y = DspFld(0).Y + 2, x0 = Work().FldDt(0).x, x1 As Single
+                       Raise(.picLabel, "MouseDown", Mouse(MouseButtons.Left, 1, x, y))
+                       Raise(.picLabel, "MouseUp", Mouse(MouseButtons.Left, 1, x, y))
+                       .picLabel.Focus()
+                       For i = 1 To 5
+                           Dim m = Message.Create(.ActiveControl.Handle, &H100, New IntPtr(Keys.Right), IntPtr.Zero)   'WM_KEYDOWN
+                           .ActiveControl.PreProcessControlMessage(m)
+                           If i = 1 Then x1 = Work().FldDt(0).x
+                       Next
+                       Menu("ﾃﾞｰﾀの上書き保存(&S)")
+                       .Hide()
+                       Dim fm As FmDvStrct
+                       FmAllRead(DataPath, FmPrimV, "a", fm, PRSN)
+                       Assert.True(x1 > x0)
+                       Assert.InRange(fm.FldDt(0).x - x0, 4.9F * (x1 - x0), 5.1F * (x1 - x0))
+                       Assert.Equal(0.5F, fm.LabelRatio)
+                   End With
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
 End Class

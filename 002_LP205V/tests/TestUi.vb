@@ -113,6 +113,13 @@ Friend Module Ui
         Return DataPath
     End Function
 
+    ' Puts the main window on screen with its Load taken as done: its first pass would take the
+    ' test runner's command line for a label to open.
+    Public Sub ShowMain()
+        GetType(frmMain).GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Single(Function(f) f.Name.EndsWith("$AppLoadF")).SetValue(Forms.frmMain, True)
+        Forms.frmMain.Show()
+    End Sub
+
     ' The program's default form instances (My.Forms).
     Public ReadOnly Property Forms As LP205V.My.MyProject.MyForms
         Get

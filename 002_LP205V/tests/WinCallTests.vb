@@ -88,6 +88,32 @@ Public Class WinCallTests
                End Sub)
     End Sub
 
+    ' J19: データの複写, restore, with the folder choice cancelled: the main window comes back with
+    ' its toolbar.
+    <Fact>
+    Public Sub CancelledRestoreBringsTheToolbarBack()
+        Ui.Run(Sub()
+                   StartIn("restore")
+                   Forms.frmMain.FormInit(False, True, 1)     'StartPrcs' steps after MainPrcs
+                   Forms.frmMain.FormSet(1)
+                   GetFmNewDt(FMDV)
+                   PrDtMainSet(FMDV, "a", PRSN)
+                   ShowMain()
+                   WhenShown(Function() Forms.frmSelect,
+                             Sub(f)
+                                 Forms.frmSelect.Dgrid.CurrentCell = Forms.frmSelect.Dgrid(Forms.frmSelect.Dgrid.GetColNm(1), 1)   '保管データの復帰
+                                 WhenShown(Function() Forms.frmSelect, Sub(g) Forms.frmSelect.cmdOK.PerformClick())
+                                 Forms.frmSelect.cmdOK.PerformClick()
+                             End Sub)
+                   WhenShown(Function() Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.Controls.OfType(Of TreeView).Any()),
+                             Sub(f) f.CancelButton.PerformClick())
+                   Utility(MsubCopy)
+                   Assert.True(Forms.frmMain.tlsSel.Visible)
+                   Forms.frmMain.Hide()
+                   Forms.frmMain = Nothing
+               End Sub)
+    End Sub
+
     ' F1 and ヘルプ ▸ 操作説明 (WorkSelPrcs, menu 4100) open the help file; the program goes on.
     <Fact>
     Public Sub HelpLeavesTheProgramRunning()
