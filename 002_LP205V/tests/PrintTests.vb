@@ -126,15 +126,15 @@ Public Class PrintTests
                        p.WaitForExit()
                        Return jobs.Trim() = ""
                    End Function
-        Dim before() As String = Nothing
         For n = 1 To 120
-            If idle() Then before = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.pdf"), {}) : Exit For
+            If idle() Then Exit For
             Threading.Thread.Sleep(500)
         Next
+        Dim before = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.pdf"), {})
         print()
         For n = 1 To 120
             Threading.Thread.Sleep(500)
-            If Not idle() Then Continue For
+            If Not idle() OrElse Not IO.Directory.Exists(dir) Then Continue For
             Dim made = IO.Directory.GetFiles(dir, "*.pdf").Except(before).ToArray()
             If made.Length > 0 Then Return made.Single()
         Next
