@@ -65,10 +65,10 @@ Partial Friend Class frmMain
             KpScrlY = Me.vscPrv.Value
             FmChangeF = True
         End If
-        ' WkFm keeps the view too: ChangeFmPr hands it back to FMDV at the next field change.
-        If FmChangeF = True Then ChangeFmPr2(FMDV, PRSN)
 
         If FmChangeF = True Then
+            ' WkFm keeps the view too: ChangeFmPr hands it back to FMDV at the next field change.
+            ChangeFmPr2(FMDV, PRSN)
 
             ' LabelOk 0 means no save, 1 save without asking, 2 ask first; 1400 saves without
             ' asking and the cases with no body never save here.

@@ -209,8 +209,7 @@ Public Class ContentJobTests
                    WhenShown(Of frmFM)(Sub(f)
                                            With f.FmGrid
                                                Dim r = .GetCellDisplayRectangle(.ColumnCount - 1, 0, False)
-                                               GetType(DataGridView).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                                                   Invoke(f.FmGrid, {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+                                               Raise(f.FmGrid, "MouseDown", Mouse(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2))
                                                cells = {.Item(1, 0).Value, .Item(2, 0).Value}
                                            End With
                                            f.cmdFmSel2(FmSelEnd).PerformClick()

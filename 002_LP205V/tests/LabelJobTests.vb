@@ -54,15 +54,6 @@ Public Class LabelJobTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Ctls(k)))
     End Function
 
-    ' The mouse or key event c gets from the user (OnMouseDown etc.).
-    Private Shared Sub Raise(ByVal c As Control, ByVal evt As String, ByVal e As EventArgs)
-        c.GetType().GetMethod("On" & evt, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {e})
-    End Sub
-
-    Private Shared Function Mouse(ByVal b As MouseButtons, ByVal clicks As Integer, ByVal x As Single, ByVal y As Single) As MouseEventArgs
-        Return New MouseEventArgs(b, clicks, CInt(x), CInt(y), 0)
-    End Function
-
     ' J1: ファイルを開く refuses a name over 30 half-width characters and opens the label chosen next.
     <Fact>
     Public Sub OpenRefusesLongNameThenLoadsTheChosenLabel()

@@ -91,6 +91,15 @@ Friend Module Ui
         Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()
     End Sub
 
+    ' The mouse or key event c gets from the user (OnMouseDown etc.).
+    Public Sub Raise(ByVal c As Control, ByVal evt As String, ByVal e As EventArgs)
+        c.GetType().GetMethod("On" & evt, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {e})
+    End Sub
+
+    Public Function Mouse(ByVal b As MouseButtons, ByVal clicks As Integer, ByVal x As Single, ByVal y As Single) As MouseEventArgs
+        Return New MouseEventArgs(b, clicks, CInt(x), CInt(y), 0)
+    End Function
+
     ' A new, empty data folder for the program, chosen through DP.lp as the program reads it.
     Public Function FreshDataPath(ByVal name As String) As String
         Dim root = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "205", "print205")
