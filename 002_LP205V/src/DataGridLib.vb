@@ -268,6 +268,7 @@ Module DataGridLib
             ' put back.
             If .DataCount < 2 Then
                 .AllowUserToAddRows = AllowUserToAddRows
+                If DataQ > 0 Then .RowCount = OldRowCount
                 Exit Sub
             End If
 
@@ -520,7 +521,7 @@ Module DataGridLib
             ' makes data row 21 the top row.
             If st + DataNm - 1 > g Then
                 'データ行数＞表示行数
-                .FirstDisplayedScrollingRowIndex = .GetRowNm(DataNm - g + 1)
+                .FirstDisplayedScrollingRowIndex = .GetRowNm(Math.Max(DataNm - g + 1, 1))
             End If
         End With
 
