@@ -86,7 +86,9 @@ Module Gradient205
         GradientSub(g, GD)
 
         g.Dispose()
+        Dim oldImage As Image = Ctrl.BackgroundImage
         Ctrl.BackgroundImage = bmap
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
 
@@ -96,7 +98,9 @@ Module Gradient205
 
         GradientSub(g, GD)
         g.Dispose()
+        Dim oldImage As Image = Lbl.BackgroundImage
         Lbl.BackgroundImage = bmap
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     ''' <summary>
@@ -136,15 +140,15 @@ Module Gradient205
 
         GradientSub(g, GD)
         g.Dispose()
+        Dim oldImage As Image = Btn.BackgroundImage
         Btn.BackgroundImage = bmap
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         With Btn
-            ' Flat buttons keep the two gradient colours in FlatAppearance, and the mouse handlers
-            ' later read them back from there.
-            If .FlatStyle = FlatStyle.Flat Then
-                .FlatAppearance.MouseOverBackColor = ColorTranslator.FromOle(GD.ColorBegin)
-                .FlatAppearance.MouseDownBackColor = ColorTranslator.FromOle(GD.ColorEnd)
-            End If
+            ' Buttons of every flat style keep the two gradient colours in FlatAppearance, and the
+            ' mouse handlers later read them back from there.
+            .FlatAppearance.MouseOverBackColor = ColorTranslator.FromOle(GD.ColorBegin)
+            .FlatAppearance.MouseDownBackColor = ColorTranslator.FromOle(GD.ColorEnd)
         End With
 
         Call SetGradientButtonHandler(Btn)
@@ -268,6 +272,7 @@ Module Gradient205
         ' Trapping
         If e.RowIndex < 0 And GridHdFlag(GridNm, 0) = 0 Then Exit Sub
         If e.RowIndex >= 0 And e.ColumnIndex > GridHdFlag(GridNm, 1) - 1 And GridHdFlag(GridNm, 2) = 0 Then Exit Sub
+        If e.RowIndex >= 0 And e.ColumnIndex < 0 And GridHdFlag(GridNm, 1) = 0 Then Exit Sub
 
         If ((e.PaintParts And DataGridViewPaintParts.Background) = DataGridViewPaintParts.Background) Then
 
