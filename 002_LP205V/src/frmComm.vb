@@ -152,13 +152,13 @@ Public Class frmComm
             DBits = Trim(LeftAsc(Prmt, K1 - 1))
             ComCom.DataBits = Val(DBits)
             Prmt = Mid(Prmt, K1 + 1)
-            Stopb = LeftAsc(Prmt, 1)
+            Stopb = Trim(Prmt)
             Select Case Stopb
                 Case "1"
                     ComCom.StopBits = IO.Ports.StopBits.One
                 Case "2"
                     ComCom.StopBits = IO.Ports.StopBits.Two
-                Case "0.5", "3"
+                Case "1.5", "0.5", "3"
                     ComCom.StopBits = IO.Ports.StopBits.OnePointFive
                 ' SerialPort rejects StopBits.None with an exception, so an unrecognised stop-bit
                 ' field ends in the error path and -1.
@@ -276,12 +276,23 @@ Public Class frmComm
                             End If
                             StockDataNo = 0
                             ' Bytes that match the start of the delimiter are held in StockData.
-                            ' If a later byte differs, the held bytes and that byte all go to the
-                            ' data and matching restarts. Example: with dlmt = vbCrLf, receiving
+                            ' If a later byte differs, the held bytes go to the data, and that
+                            ' byte too unless it starts the delimiter again, in which case
+                            ' matching continues from it. Example: with dlmt = vbCrLf, receiving
                             ' CR then "X" adds both bytes.
                             Do
                                 StockDataNo = StockDataNo + 1
                                 StockData(StockDataNo - 1) = tmpByte(0)
+                                Do While .BytesToRead = 0
+                                    Application.DoEvents()
+                                    If CheckInKey(ComCancelCodeNow) Then
+                                        CommStopF = True
+                                    End If
+                                    If CommStopF Then
+                                        CommGet = -1
+                                        Exit Try
+                                    End If
+                                Loop
                                 .Read(tmpByte, 0, 1)
                                 If tmpByte(0) <> StopCode(DlmtN - 1) Then
                                     Dim StockNo As Short
@@ -290,11 +301,14 @@ Public Class frmComm
                                         ReDim Preserve GetByte(GetByteCount - 1)
                                         GetByte(GetByteCount - 1) = StockData(StockNo - 1)
                                     Next
-                                    GetByteCount = GetByteCount + 1
-                                    ReDim Preserve GetByte(GetByteCount - 1)
-                                    GetByte(GetByteCount - 1) = tmpByte(0)
+                                    StockDataNo = 0
                                     DlmtN = 1
-                                    Exit Do
+                                    If tmpByte(0) <> StopCode(0) Then
+                                        GetByteCount = GetByteCount + 1
+                                        ReDim Preserve GetByte(GetByteCount - 1)
+                                        GetByte(GetByteCount - 1) = tmpByte(0)
+                                        Exit Do
+                                    End If
                                 End If
                                 DlmtN = DlmtN + 1
                             Loop While DlmtN <= DlmtLen
@@ -352,6 +366,7 @@ Public Class frmComm
         Try
             If CommCancelTmr(ObjNm) > 0 Then
                 tmrComm.Interval = CommCancelTmr(ObjNm)
+                ComCancelCodeNow = CommCancelCode(ObjNm)
                 tmrComm.Enabled = True
             End If
             Dim comEncoding As System.Text.Encoding = _
@@ -399,6 +414,20 @@ Public Class frmComm
                             Do
                                 StockDataNo = StockDataNo + 1
                                 StockData(StockDataNo - 1) = tmpByte(0)
+                                Do While .BytesToRead = 0
+                                    Application.DoEvents()
+                                    If TimeOutF Then
+                                        CommGetTO = -2
+                                        Exit Try
+                                    End If
+                                    If CheckInKey(ComCancelCodeNow) Then
+                                        CommStopF = True
+                                    End If
+                                    If CommStopF Then
+                                        CommGetTO = -1
+                                        Exit Try
+                                    End If
+                                Loop
                                 .Read(tmpByte, 0, 1)
                                 If tmpByte(0) <> StopCode(DlmtN - 1) Then
                                     Dim StockNo As Short
@@ -407,11 +436,14 @@ Public Class frmComm
                                         ReDim Preserve GetByte(GetByteCount - 1)
                                         GetByte(GetByteCount - 1) = StockData(StockNo - 1)
                                     Next
-                                    GetByteCount = GetByteCount + 1
-                                    ReDim Preserve GetByte(GetByteCount - 1)
-                                    GetByte(GetByteCount - 1) = tmpByte(0)
+                                    StockDataNo = 0
                                     DlmtN = 1
-                                    Exit Do
+                                    If tmpByte(0) <> StopCode(0) Then
+                                        GetByteCount = GetByteCount + 1
+                                        ReDim Preserve GetByte(GetByteCount - 1)
+                                        GetByte(GetByteCount - 1) = tmpByte(0)
+                                        Exit Do
+                                    End If
                                 End If
                                 DlmtN = DlmtN + 1
                             Loop While DlmtN <= DlmtLen
@@ -485,7 +517,7 @@ Public Class frmComm
     End Sub
     '
     Private Sub frmComm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' ComCancelCodeNow is only set by CommGet, and both receive functions clear it to 0 on
+        ' ComCancelCodeNow is only set by the receive functions, and both clear it to 0 on
         ' exit.
         If e.KeyCode = ComCancelCodeNow Then
             CommStopF = True
