@@ -157,7 +157,7 @@ Friend Class frmFM
 		Dim ModifyResult As Integer
 		With sender
 			' Only the last column opens the variable editor, and only while PrRegF is set.
-			If (PrRegF And (e.ColumnIndex = (.columncount - 1))) Then
+			If (PrRegF And (e.ColumnIndex = (.columncount - 1)) And (e.RowIndex >= 0)) Then
 				'「..」をクリックした時
 				ModifyResult = ModifyVarData(e.ColumnIndex, e.RowIndex)
 				.currentcell = .item(e.ColumnIndex - 1, e.RowIndex)
