@@ -109,10 +109,9 @@ Friend Class frmLabelStat
         '■各コントロールに色を設定
 
         If Color205.InitializedFlag = False Then Color205 = Color205Default
-        ' LightBack is read before Initialize runs, so it holds the value from Color205 or its
-        ' default as they stand.
-        Dim LightBack As Integer = Color205.LightBack
+        ' LightBack is read after Initialize runs, so it holds an initialized value.
         If Color205.InitializedFlag = False Then Color205.Initialize()
+        Dim LightBack As Integer = Color205.LightBack
 
         SetColorFromOle(Me, -2, LightBack)      'ﾌｫｰﾑ
         SetColorFromOle(lblSizeX, Color205.Msg2, -2) 'ﾗﾍﾞﾙｻｲｽﾞ
@@ -168,7 +167,7 @@ Friend Class frmLabelStat
             'ﾌｫｰﾑここから
             Dim WW As Short = 6 'frmMain
             'APPICON
-            .Icon = MainIcon
+            Me.Icon = MainIcon
 
             '■フォームでリサイズする
 
@@ -312,9 +311,8 @@ Friend Class frmLabelStat
             SetInBoxHandler(cboStSize, True, False, True)
         End With
 
-        ' This left value is negative whenever the frame is wider than the label plus combo
-        ' offset. SetLabel then keeps the label's existing Left.
-        SetLabel(lblPpSizeX, FontS, tp, nowLft - fraSheetSet.Width - SpSS)
+        ' The label is placed to the left of its text box, separated by SpSS.
+        SetLabel(lblPpSizeX, FontS, tp, nowLft - lblPpSizeX.Width - SpSS)
 
         SetTextBox(txtPpSizeX, FontM, tp - 3, nowLft)
         With txtPpSizeX
