@@ -97,10 +97,9 @@ Friend Class frmLabelStat2
     '各コントロールのカラーを設定する
     Private Sub SetCtrlColor()
         If Color205.InitializedFlag = False Then Color205 = Color205Default
+        If Color205.InitializedFlag = False Then Color205.Initialize()
 
         Dim BackOleColor As Integer = Color205.LightBack
-
-        If Color205.InitializedFlag = False Then Color205.Initialize()
 
         SetColorFromOle(Me, -2, BackOleColor)
         SetColorFromOle(lblSizeX, Color205.Msg2, -2)
@@ -285,6 +284,7 @@ Friend Class frmLabelStat2
             .Text = PpLc & " 設定"
             Dim G As System.Drawing.Graphics = .CreateGraphics()
             ControlPaint.DrawBorder(G, .ClientRectangle, Color.Red, ButtonBorderStyle.Solid)
+            G.Dispose()
 
         End With
 
@@ -379,7 +379,7 @@ Friend Class frmLabelStat2
             ToolTipSetting(lblStSizeT, ToolTip1Str)
             ToolTipSetting(cboStSize, ToolTip1Str)
 
-            SetLabel(lblPpSizeX, sFont, [sTop], WkLeft - .Width - CP)
+            SetLabel(lblPpSizeX, sFont, [sTop], WkLeft - lblPpSizeX.Width - CP)
             SetTextBox(txtPpSizeX, wkFont, [sTop] - 3, WkLeft)
             With txtPpSizeX
                 .Width = 50
@@ -676,6 +676,11 @@ Friend Class frmLabelStat2
     Private Sub PageLayOutOff()
         If IT.PageLayOutF = 0 Then Exit Sub
         picLayOut.Controls.Clear()
+        If picLbl IsNot Nothing Then
+            For Each p As PictureBox In picLbl
+                If p IsNot Nothing Then p.Dispose()
+            Next
+        End If
         Me.Height = KeepFormHeight
     End Sub
 
@@ -946,7 +951,7 @@ Friend Class frmLabelStat2
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-            Dim r As New System.Drawing.Rectangle(0, 0, e.ClipRectangle.Width, e.ClipRectangle.Height)
+            Dim r As New System.Drawing.Rectangle(0, 0, Me.Width, Me.Height)
 
             ControlPaint.DrawBorder(e.Graphics, r, BorderColor, ButtonBorderStyle.Solid)
         End Sub
