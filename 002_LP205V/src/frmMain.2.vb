@@ -475,7 +475,9 @@ Partial Friend Class frmMain
                             End If
                         Else
                             Rslt = PutFmDt(PrdtRegNm, FmFile, FMDV, FMID, Fmbfr, SortMod)
-                            FmChangeF = False
+                            If Rslt = 0 Then
+                                FmChangeF = False
+                            End If
                         End If
                     End If
                     PrDtMainSet(FMDV, RegName, PRSN) 'ﾊﾟﾗﾒｰﾀメイン画面設定
@@ -515,6 +517,11 @@ ErrorHandler:
                 Rslt = SelectLblSave()
                 If Rslt = (1) Then
                     Rslt = FmDtSave(RegName, PRSN, PrdtRegNm)
+                    If Rslt <> 0 Then
+                        MenuSel = 0
+                        WorkSelF = -1
+                        Exit Sub
+                    End If
                     SaveMsgOn()
                 ElseIf Rslt <> (0) Then
                     MenuSel = 0
