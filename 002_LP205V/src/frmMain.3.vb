@@ -245,6 +245,11 @@ Partial Friend Class frmMain
 
 		If BtnSetFlag = True Then
 			' Four function buttons with Tag 0 to 3, each given its matching F1 to F4 image.
+			If cmdSel IsNot Nothing Then
+				For i = 0 To UBound(cmdSel)
+					If cmdSel(i) IsNot Nothing Then cmdSel(i).Dispose()
+				Next i
+			End If
 			ReDim cmdSel(3)
 			For i = 0 To 3
 				cmdSel(i) = New System.Windows.Forms.Button
@@ -273,6 +278,11 @@ Partial Friend Class frmMain
 		End If
 
 		' Every call creates one hidden label per field on picLabel, indexed 0 to MaxFldQ - 1.
+		If lblFldNm2 IsNot Nothing Then
+			For i = 0 To UBound(lblFldNm2)
+				If lblFldNm2(i) IsNot Nothing Then lblFldNm2(i).Dispose()
+			Next i
+		End If
 		ReDim lblFldNm2(MaxFldQ - 1)
 		For i = 0 To MaxFldQ - 1
 			lblFldNm2(i) = New Label()
