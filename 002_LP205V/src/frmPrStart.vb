@@ -186,8 +186,8 @@ Friend Class frmPrStart
 		Dim Grad As Gradient205.Gradient
 		
 		If Color205.InitializedFlag = False Then Color205 = Color205Default
-		BackColor = Color205.LightBack
 		If Color205.InitializedFlag = False Then Color205.Initialize()
+		BackColor = Color205.LightBack
 		
 		SetColorFromOle(Me, -2, BackColor)
 		SetColorFromOle(fraSheet, -2, BackColor)
