@@ -148,7 +148,7 @@ Friend Class frmSplash
 			With lblPro(1)
 				' This must follow the width set above, because the provider is centred on the
 				' outer width less 6 for the frame.
-				.Left = (Me.Width - .Width) / 2 - 6
+				.Left = (Me.Width - 6 - .Width) / 2
 				.Top = fittop + 20
 				fittop = .Top + .Height
 			End With
