@@ -22,10 +22,10 @@ Partial Friend Class frmString
         ' set intial value if not set
         If Color205.InitializedFlag = False Then Color205 = Color205Default
 
-        ' Set Control Color
-        BackColor = Color205.LightBack
         ' Runs only when the default assigned above still reports itself uninitialized.
         If Color205.InitializedFlag = False Then Color205.Initialize()
+        ' Set Control Color
+        BackColor = Color205.LightBack
 
         ' Form
         SetColorFromOle(Me, -2, BackColor)
