@@ -739,7 +739,11 @@ Partial Class frmString
 
         With Btn
             ' In the Marlett symbol font the character "6" is drawn as a down-pointing triangle.
-            .Font = New Font("Marlett", 6, FontStyle.Regular)
+            Static MarlettFont As Font
+            If MarlettFont Is Nothing Then
+                MarlettFont = New Font("Marlett", 6, FontStyle.Regular)
+            End If
+            .Font = MarlettFont
             .Text = "6" '► ▼
             .TextAlign = ContentAlignment.MiddleCenter
             .Width = 17
