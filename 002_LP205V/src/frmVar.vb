@@ -185,10 +185,10 @@ Friend Class frmVar
 
         With Me
 
-            BackColor = Color205.LightBack
             If Not Color205.InitializedFlag Then
                 Color205.Initialize()
             End If
+            BackColor = Color205.LightBack
 
             SetColorFromOle(Me, -2, BackColor)
             GradCol1 = New Gradient(BackColor, ColorOffset(BackColor, -657930), Gradient.Direc.Right_90, True)
