@@ -526,7 +526,11 @@ Partial Module mdlFM
 					j = Val(Left(wWk(i - 1), p1 - 1))
 					w = Trim(Mid(wWk(i - 1), p1 + 1, CShort(p2 - p1) - 1))
 					p1 = InStr(w, ",")
-					If p1 < 2 Then
+					If j = FldNm Then
+						ConvCopyData = 1
+					ElseIf j < 1 Or j > fldQ Then 
+						ConvCopyData = 2
+					ElseIf p1 < 2 Then
 						ConvCopyData = 3
 					Else
 						RetDt = RetDt & Mid(RealDt(j - 1), CInt(Val(Left(w, p1 - 1))), CInt(Val(Mid(w, p1 + 1))))
