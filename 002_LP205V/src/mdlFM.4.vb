@@ -191,6 +191,7 @@ Error_Renamed:
 				Exit Function
 			End If
 			' The digit count caps Min and Max. For example, 3 digits allows values up to 999.
+			i = 1
 			iLen = .txtSN(1).Text
 			ErFlag = 0
 			ErChar = ""
@@ -214,7 +215,7 @@ Error_Renamed:
 							ErChar = "０以上が必要"
 						ElseIf v > Val(New String("9", CInt(iLen))) Then 
 							ErChar = "連番桁数以内が必要"
-						ElseIf CSng(.txtSN(2).Text) > CSng(.txtSN(3).Text) Then 
+						ElseIf IsNumeric(.txtSN(3).Text) AndAlso CSng(.txtSN(2).Text) > CSng(.txtSN(3).Text) Then 
 							ErChar = "最小値が最大値より大"
 						End If
 					' The step is not checked, so any value, negative included, passes.
