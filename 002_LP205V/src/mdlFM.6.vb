@@ -80,6 +80,7 @@ Partial Module mdlFM
                 ' search returns -1 before the index is written.
                 If mdlID.IdSrch(ID, Bfr, FM.FmNam, 0, RegNm, rec) <> 0 Then
                     Msg = "インデックス処理に失敗しました。作業を中止します。"
+                    frmMSG.MsgOff()
                     MsgBox(Msg, MsgBoxStyle.Exclamation, DbgName)
                     PutFmDt = -1  'False
                     Exit Function
@@ -117,7 +118,10 @@ Partial Module mdlFM
 		Msg = "データ書込中、しばらくお待ち下さい"
         frmMSG.MsgOn(Msg, DbgName)
 		
-        If (AtypeF = 0) Then
+		' The data record is written whatever AtypeF is. The index is updated only after this
+		' write succeeded, and the function returns the result of the last write.
+		RtnCode = PrdtWrite(PrFile, rec, FM, PrRegNam, PRSN)
+        If (RtnCode = 0 AndAlso AtypeF = 0) Then
             ' With AtypeF 0, the index entry is stored with FM.rec, which links it to its format
             ' record. Otherwise the index is not touched.
             mdlID.IdStore2(ID, Bfr, RegNm, PrRegNam, FM.rec, rec)  'インデックス整理
@@ -125,8 +129,9 @@ Partial Module mdlFM
             ID.regQ = BaseLib205.IsMax(ID.regQ, RegNm)
 			If (Smode > 0) Then
                 mdlID.IdSort(ID, Bfr, Smode)
-                If (mdlID.IdSrch(ID, Bfr, FM.FmNam, 0, RegNm, rec) <> 0) Then
+                If (mdlID.IdSrch(ID, Bfr, PrRegNam, 0, RegNm, rec) <> 0) Then
                     Msg = "インデックス処理に失敗しました。作業を中止します。"
+                    frmMSG.MsgOff()
                     MsgBox(Msg, MsgBoxStyle.Exclamation, DbgName)
                     PutPrDt = -1  'False
                     Exit Function
@@ -134,9 +139,6 @@ Partial Module mdlFM
 			End If
 			RtnCode = mdlID.IdWrite(ID, Bfr)
 		End If
-		' The data record is written whatever AtypeF is, and the function returns the result of
-		' this write.
-		RtnCode = PrdtWrite(PrFile, rec, FM, PrRegNam, PRSN)
 		
 		frmMSG.MsgOff()
 		PutPrDt = RtnCode
