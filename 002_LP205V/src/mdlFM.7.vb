@@ -104,6 +104,7 @@ Partial Module mdlFM
 			If RTrim(VarDt) = "" Then
 				'UPGRADE_WARNING: 値 -1 の'cboVarName.ListIndex'プロパティが設定されました。 ご確認ください。
 				.SelectedIndex = -1
+				htVarDt = -1
 			Else
 				'UPGRADE_WARNING: frmVar.cboVarName に既定のプロパティが存在しない可能性があります。 新しいプロパティを取得するには、ここをクリックしてください。 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
 				htVarDt = SrchTable((frmVar.cboVarName), VarDt)
