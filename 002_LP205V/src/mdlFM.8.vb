@@ -102,8 +102,14 @@ Partial Module mdlFM
 			' Type 2 boxes cannot be flipped; a step that would make a side negative is dropped
 			' for that axis.
 			If (WkFm.FldDt(nm - 1).FldType = 2) Then
-				If DspFld(nm - 1).Width + GolW < 0 Then GolW = 0
-				If DspFld(nm - 1).Height + GolH < 0 Then GolH = 0
+				If DspFld(nm - 1).Width + GolW < 0 Then
+					If LineDrawFlag = 1 Or LineDrawFlag = 7 Or LineDrawFlag = 8 Then DspFld(nm - 1).X = DspFld(nm - 1).X - moveX
+					GolW = 0
+				End If
+				If DspFld(nm - 1).Height + GolH < 0 Then
+					If LineDrawFlag = 1 Or LineDrawFlag = 2 Or LineDrawFlag = 3 Then DspFld(nm - 1).Y = DspFld(nm - 1).Y - moveY
+					GolH = 0
+				End If
 			End If
 			
 			If (Math.Abs(DspFld(nm - 1).Height) < 2) Or (Math.Abs(DspFld(nm - 1).Width) < 2) Then
@@ -423,8 +429,8 @@ Err_Renamed:
 		
 		'ＩＤファイル初期設定
 		With IdDt
-			.flnam = LeftAsc(IdFile, .NamLen)
 			.NamLen = 30
+			.flnam = LeftAsc(IdFile, .NamLen)
 			.IdLen = .NamLen + 2
 			.maxq = MAX_ID
 			.dtQ = 0
@@ -444,7 +450,7 @@ Err_Renamed:
 			FlN = FreeFile
 			FileOpen(FlN, FmFile, OpenMode.Random, , , FMsz)
 			
-			qtmp = LOF(FlN) / FMsz
+			qtmp = LOF(FlN) \ FMsz
 			If LOF(FlN) Mod FMsz > FMsz / 2 Then qtmp = qtmp + 1
 			
 			
