@@ -289,6 +289,7 @@ Partial Module mdlFM
 
             .picLblBack.Width = MMToPixel_X(FM.Lx, MGpic)
             .picLblBack.Height = MMToPixel_Y(FM.Ly, MGpic)
+            MGpic.Dispose()
 
             .LabelRatio = FM.LabelRatio
             ' A ratio outside 1/16 to 16 is reset to 1.
@@ -314,10 +315,14 @@ Partial Module mdlFM
         If IsNothing(BGI.NowImgFile) Then
             Exit Sub
         Else
-            setiimg = Image.FromFile(BGI.NowImgFile)
+            Using srcImg As Image = Image.FromFile(BGI.NowImgFile)
+                setiimg = New Bitmap(srcImg)
+            End Using
             With frmMain.picLabel
                 .BackgroundImageLayout = ImageLayout.Stretch
+                Dim oldImg As Image = .BackgroundImage
                 .BackgroundImage = setiimg
+                If oldImg IsNot Nothing Then oldImg.Dispose()
                 go_picLabel.DrawImage(.BackgroundImage, .ClientRectangle)
             End With
         End If
