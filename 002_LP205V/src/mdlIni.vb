@@ -1014,20 +1014,18 @@ Module mdlIni
                 '
             Case 161 To 180 : IT.FormWidth2(nm - 161) = Val(dt)
             Case 181 To 200 : IT.FormHeight2(nm - 181) = Val(dt)
-            ' These fields take the raw text through implicit conversion under Option Strict Off,
-            ' not through Val. Empty or non-numeric text raises an exception here instead of
-            ' giving 0.
-            Case 201 To 220 : IT.FormPosX(nm - 201) = dt
-            Case 221 To 240 : IT.FormPosY(nm - 221) = dt
+            ' These fields also go through Val, so empty or non-numeric text gives 0.
+            Case 201 To 220 : IT.FormPosX(nm - 201) = Val(dt)
+            Case 221 To 240 : IT.FormPosY(nm - 221) = Val(dt)
 
             Case 241 To 280 'ダミー
                 '
             Case 281 : IT.AdrsPathName = dt
-            Case 282 : IT.AdrsPosX = dt
-            Case 283 : IT.AdrsPosY = dt
-            Case 284 : IT.AdrsGridWidth = dt
-            Case 285 : IT.AdrsGridHeight = dt
-            Case 286 To 286 + mdlMain.MaxAdrsItemQ - 1 : IT.AdrsGridItemWidth(nm - 286) = dt
+            Case 282 : IT.AdrsPosX = Val(dt)
+            Case 283 : IT.AdrsPosY = Val(dt)
+            Case 284 : IT.AdrsGridWidth = Val(dt)
+            Case 285 : IT.AdrsGridHeight = Val(dt)
+            Case 286 To 286 + mdlMain.MaxAdrsItemQ - 1 : IT.AdrsGridItemWidth(nm - 286) = Val(dt)
             Case 310 'ダミー
                 '
         End Select

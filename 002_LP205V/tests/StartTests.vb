@@ -1,6 +1,7 @@
 Imports System.IO
 
-' J1: the start. A new data folder gets default settings; INIT.lp written at the end reads back.
+' J1: the start. A new data folder gets default settings; INIT.lp written at the end reads back,
+' also with a value left empty.
 Public Class StartTests
     <Fact>
     Public Sub FirstRunTakesDefaultsAndInitLpReadsBack()
@@ -21,6 +22,12 @@ Public Class StartTests
                    Assert.Equal(640, back.FormWidth2(1))
                    Assert.Equal("C:\住所録\a,b.csv", back.AdrsPathName)
                    Assert.Equal(IT.ImgDpiOfst, back.ImgDpiOfst)
+                   ' An empty window position (line 201) reads as 0.
+                   Dim sjis = Text.Encoding.GetEncoding("shift_jis"), lines = File.ReadAllLines(InitFile, sjis)
+                   lines(200) = ""
+                   File.WriteAllLines(InitFile, lines, sjis)
+                   Assert.Equal(CShort(0), InitRead(InitFile, back))
+                   Assert.Equal(0, back.FormPosX(0))
                End Sub)
     End Sub
 End Class
