@@ -556,12 +556,13 @@ SYSERR:
 
     Private Sub GetDataPath()
         Dim aPath As String = ""
+        Dim Dnum As Integer = 0
 
         On Error GoTo SetNewDataPath
         ' DP.lp holds one quoted path written by WriteLine, which Input reads back. A missing or
         ' unreadable file falls through to the default folder, which is then written out.
         If FileCheck(DataPathFile) = 0 Then
-            Dim Dnum = FreeFile()
+            Dnum = FreeFile()
             FileOpen(Dnum, DataPathFile, OpenMode.Input)
             Input(Dnum, aPath)
             FileClose(Dnum)
@@ -569,6 +570,7 @@ SYSERR:
             Exit Sub
         End If
 SetNewDataPath:
+        If Dnum <> 0 Then FileClose(Dnum)
         DataPath = LinkPathFile(RootDataPath, DfltDataPath)
         DataPathWrite()
     End Sub
@@ -839,6 +841,7 @@ ERQuit:
         Dim rtn As Short
         If FmDataType = 1 Then
             rtn = FmAllWrite(DataPath, FmPrimV, RegNam, FMDV, PRSN)
+            FmDtSave = rtn
         Else
             ' In the separate-file layout, the label is written first and its print data only if
             ' that succeeded.
@@ -1020,11 +1023,14 @@ ERQuit:
                                 End If
                             End If
                             ' Stops the run at the first job that printed nothing, was refused at
-                            ' the start prompt, or failed to save its advanced serials.
+                            ' the start prompt, or failed to save its advanced serials, as does a
+                            ' job whose label could not be read (Else below).
                             If rtn < 1 Or wRtn < 0 Then
                                 Exit For
                             End If
                             cnt += 1
+                        Else
+                            Exit For
                         End If
                     Next
                     frmMain.FormSet(1)
