@@ -1,6 +1,6 @@
 Imports System.Linq
 
-' Jobs 6-10 of issue 10: variable data, the text window, print contents as a list, saving and the
+' Variable data, the text window, print contents as a list, saving and the
 ' print dialog, each through the function or form its menu or button runs.
 Public Class ContentJobTests
     ' Runs acts(i) at the i-th time a form of type T comes on screen, as a user working in it.
@@ -52,7 +52,7 @@ Public Class ContentJobTests
         Next
     End Function
 
-    ' J6: from the field dialog's 変数 button, a serial with max below min is refused and the box
+    ' From the field dialog's 変数 button, a serial with max below min is refused and the box
     ' comes back; corrected, the serial goes with the field.
     <Fact>
     Public Sub SerialMaxBelowMinRefusedThenKept()
@@ -81,7 +81,7 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    ' J6: external variables named in the box are added to the table file one after another.
+    ' External variables named in the box are added to the table file one after another.
     <Fact>
     Public Sub NewExternalVariablesAddedToTable()
         Ui.Run(Sub()
@@ -107,7 +107,7 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    ' J7: the field dialog's detach button opens the text window; a long text typed there becomes
+    ' The field dialog's detach button opens the text window; a long text typed there becomes
     ' the field's text, and the window's use and font size are kept for the next time.
     <Fact>
     Public Sub TextWindowFillsFieldAndKeepsSize()
@@ -128,7 +128,7 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    ' J8: in the list a text is edited and its field moved up; 登録 saves the label in that order
+    ' In the list a text is edited and its field moved up; 登録 saves the label in that order
     ' and gives the other windows back.
     <Fact>
     Public Sub ContentsListEditsMovesAndSaves()
@@ -158,7 +158,7 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    ' J9: 上書き保存 writes the edit to the label's file; 名前を付けて保存 refuses a name over 30
+    ' 上書き保存 writes the edit to the label's file; 名前を付けて保存 refuses a name over 30
     ' half-width characters, then saves under the name typed next.
     <Fact>
     Public Sub SaveAndSaveUnderANewName()
@@ -189,7 +189,7 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    ' J8: a click on a serial field's 変数 column opens the variable dialog on the field's text;
+    ' A click on a serial field's 変数 column opens the variable dialog on the field's text;
     ' the text it gives back goes into the field's contents, and the column keeps its name.
     <Fact>
     Public Sub ContentsListVariableColumnEditsTheFieldsText()
@@ -225,7 +225,7 @@ Public Class ContentJobTests
                End Sub)
     End Sub
 
-    ' J10: 印刷 on a 2 x 2 sheet refuses start position 5, then prints 3 labels from position 2:
+    ' 印刷 on a 2 x 2 sheet refuses start position 5, then prints 3 labels from position 2:
     ' in demo mode every field starts with "0", the serial advances after its repeat of 2, and
     ' the status bar counts the labels.
     <Fact>

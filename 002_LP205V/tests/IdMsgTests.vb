@@ -23,7 +23,7 @@ Public Class IdMsgTests
                End Sub)
     End Sub
 
-    ' J9: PrCrct fills frmFM's grid data from the label (Direction 0) and puts it back after 登録
+    ' PrCrct fills frmFM's grid data from the label (Direction 0) and puts it back after 登録
     ' (Direction 1); unedited, the label's texts and variable marks come back as they were.
     <Fact>
     Public Sub PrConvBRoundTripLeavesLabelUnchanged()
@@ -49,7 +49,7 @@ Public Class IdMsgTests
                End Sub)
     End Sub
 
-    ' J1: with no label the start offers NoFmSelect's menu, filled from 1; Msg205 answers the
+    ' With no label the start offers NoFmSelect's menu, filled from 1; Msg205 answers the
     ' 1-based number of the button pressed.
     <Fact>
     Public Sub Msg205AnswersTheButtonNumberFromOne()

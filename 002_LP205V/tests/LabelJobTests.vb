@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Jobs 1-5 of issue 10: open, new label, label settings, fields and their arrangement, each from
+' Open, new label, label settings, fields and their arrangement, each from
 ' the main window's menu, button or mouse as the user starts it.
 Public Class LabelJobTests
     ' Saved labels (one text field "A" at 10 mm, 10 mm), the last one loaded into the main window.
@@ -54,7 +54,7 @@ Public Class LabelJobTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Ctls(k)))
     End Function
 
-    ' J1: ファイルを開く refuses a name over 30 half-width characters and opens the label chosen next.
+    ' ファイルを開く refuses a name over 30 half-width characters and opens the label chosen next.
     <Fact>
     Public Sub OpenRefusesLongNameThenLoadsTheChosenLabel()
         Ui.Run(Sub()
@@ -74,7 +74,7 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' J2: 新規登録 refuses a registered name, then writes the label under a new one at its paper size.
+    ' 新規登録 refuses a registered name, then writes the label under a new one at its paper size.
     <Fact>
     Public Sub NewLabelRefusesRegisteredNameThenWritesTheNewOne()
         Ui.Run(Sub()
@@ -100,7 +100,7 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' J3: 設定 refuses a label larger than the paper; then a 2 x 2 sheet with margins and gaps is
+    ' 設定 refuses a label larger than the paper; then a 2 x 2 sheet with margins and gaps is
     ' copied under a new name (データのコピー).
     <Fact>
     Public Sub SettingsRefuseLabelOverPaperThenCopyKeepsTheLayout()
@@ -133,7 +133,7 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' J4: a right click adds a text field, a double click changes it, 削除 deletes it; at the field
+    ' A right click adds a text field, a double click changes it, 削除 deletes it; at the field
     ' limit a new one is refused.
     <Fact>
     Public Sub FieldAddChangeDeleteAndTheLimit()
@@ -167,7 +167,7 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' J5: a drag moves the field, an arrow key nudges it and undo takes the nudge back; zoom
+    ' A drag moves the field, an arrow key nudges it and undo takes the nudge back; zoom
     ' and scroll go with the field into the saved label.
     <Fact>
     Public Sub DragArrowUndoZoomAndScrollAreSaved()
@@ -198,7 +198,7 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' J5: on screen, each arrow press reaches the label as the focused control and moves the
+    ' On screen, each arrow press reaches the label as the focused control and moves the
     ' field a step; a zoom saved once stays in the file when the moved field is saved again.
     <Fact>
     Public Sub ArrowPressesEachMoveAndTheSavedZoomStays()

@@ -169,7 +169,7 @@ Public Class PrintTests
                End Sub)
     End Sub
 
-    ' J12: 2 sheets of a label without a serial are one print of 2 pages; the second page is
+    ' 2 sheets of a label without a serial are one print of 2 pages; the second page is
     ' drawn as the first.
     <Fact>
     Public Sub TwoSheetsOfOneLabelAreTwoSamePages()

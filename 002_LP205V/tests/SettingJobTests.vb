@@ -1,6 +1,6 @@
 Imports System.IO
 
-' Jobs 11-15 of issue 11: file print, printer setup, counter and offsets, initial settings and the
+' File print, printer setup, counter and offsets, initial settings and the
 ' external-variable name table, each through the function its menu runs.
 Public Class SettingJobTests
     ' Runs act once f is on screen, as a user working in the dialog.
@@ -14,7 +14,7 @@ Public Class SettingJobTests
         t.Start()
     End Sub
 
-    ' J13: each Shift-JIS row fills the "CSV 2+1" field and prints; a file too short is reported.
+    ' Each Shift-JIS row fills the "CSV 2+1" field and prints; a file too short is reported.
     <Fact>
     Public Sub FilePrintFillsCsvFieldRowByRowUntilTheFileRunsOut()
         Ui.Run(Sub()
@@ -41,7 +41,7 @@ Public Class SettingJobTests
                End Sub)
     End Sub
 
-    ' J14: a printer kept in INIT.lp that is gone: the start goes on, printing is refused, and the
+    ' A printer kept in INIT.lp that is gone: the start goes on, printing is refused, and the
     ' printer setup dialog takes a printer that exists.
     <Fact>
     Public Sub PrinterSetupReplacesAPrinterThatIsGone()
@@ -58,7 +58,7 @@ Public Class SettingJobTests
                End Sub)
     End Sub
 
-    ' J15: a value out of range is refused (retry, then cancel keeps INIT.lp unwritten); values in
+    ' A value out of range is refused (retry, then cancel keeps INIT.lp unwritten); values in
     ' range are kept in INIT.lp at once.
     <Fact>
     Public Sub CounterAndOffsetsRefuseOutOfRangeAndKeepTheRest()
@@ -84,7 +84,7 @@ Public Class SettingJobTests
                End Sub)
     End Sub
 
-    ' J16: the five rows come back from the dialog into INIT.lp, and the restart applies them.
+    ' The five rows come back from the dialog into INIT.lp, and the restart applies them.
     <Fact>
     Public Sub InitialSettingsAreKeptAndTakeEffectOnRestart()
         Ui.Run(Sub()
@@ -111,7 +111,7 @@ Public Class SettingJobTests
                End Sub)
     End Sub
 
-    ' J17: with no VarName.lp the table opens empty; rows are added, a duplicate name is refused,
+    ' With no VarName.lp the table opens empty; rows are added, a duplicate name is refused,
     ' a "***" row is dropped, and VarName.lp is written sorted by name.
     <Fact>
     Public Sub VarNameTableOpensEmptyRefusesDuplicatesAndSavesSorted()

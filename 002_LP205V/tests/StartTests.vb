@@ -1,6 +1,6 @@
 Imports System.IO
 
-' J1: the start. A new data folder gets default settings; INIT.lp written at the end reads back,
+' The start. A new data folder gets default settings; INIT.lp written at the end reads back,
 ' also with a value left empty.
 Public Class StartTests
     <Fact>

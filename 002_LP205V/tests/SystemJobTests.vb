@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Text
 
-' Jobs 16-20 of issue 11: address book, data folder, version, exit and the emergency save.
+' Address book, data folder, version, exit and the emergency save.
 Public Class SystemJobTests
     Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding(932)
 
@@ -30,7 +30,7 @@ Public Class SystemJobTests
         End Using
     End Sub
 
-    ' J16: a CSV of more rows than the book holds opens cut to 1000 rows (the last one blank),
+    ' A CSV of more rows than the book holds opens cut to 1000 rows (the last one blank),
     ' with the marks as codes; the first row is deleted and the rest saved back as CSV, without
     ' the blank row at the end.
     <Fact>
@@ -49,7 +49,7 @@ Public Class SystemJobTests
                End Sub)
     End Sub
 
-    ' J17: the folder dialog answered with the same folder changes nothing; a new folder is
+    ' The folder dialog answered with the same folder changes nothing; a new folder is
     ' written to DP.lp as ChangeDataPath does below the dialog, and the start then takes its
     ' settings and files from there, making the folder.
     <Fact>
@@ -69,7 +69,7 @@ Public Class SystemJobTests
                End Sub)
     End Sub
 
-    ' J18: バージョン表示 shows the splash as a box, with " Demo" in demo mode, closed by 終了.
+    ' バージョン表示 shows the splash as a box, with " Demo" in demo mode, closed by 終了.
     <Fact>
     Public Sub VersionShowsSplashBoxWithDemo()
         Ui.Run(Sub()
@@ -83,7 +83,7 @@ Public Class SystemJobTests
                End Sub)
     End Sub
 
-    ' J19: 終了 asks to save the edit (a zoom change) and saves it, keeps the window position and
+    ' 終了 asks to save the edit (a zoom change) and saves it, keeps the window position and
     ' the label in INIT.lp; the next start reads them with no question.
     <Fact>
     Public Sub ExitSavesEditPositionAndLastLabel()
@@ -103,7 +103,7 @@ Public Class SystemJobTests
                End Sub)
     End Sub
 
-    ' J20: an unexpected error in a menu job (the label file cannot be written) saves the edits as
+    ' An unexpected error in a menu job (the label file cannot be written) saves the edits as
     ' <name>BAK<MMddHHmm>.lpv before the program ends.
     <Fact>
     Public Sub UnexpectedErrorSavesBakCopy()

@@ -30,7 +30,7 @@ Public Class WinCallTests
                   End Sub)
     End Sub
 
-    ' J5: frmString's 外部ファイル読込 (cmdPathName_Click) hands SetImageFile a picture from outside the
+    ' frmString's 外部ファイル読込 (cmdPathName_Click) hands SetImageFile a picture from outside the
     ' gallery; it is copied in, under a new name asked for when the gallery has one of that name.
     <Fact>
     Public Sub ImageFromOutsideTheGalleryIsCopiedIn()
@@ -66,7 +66,7 @@ Public Class WinCallTests
                End Sub)
     End Sub
 
-    ' J19: 補助機能 ▸ データの複写 (Utility → AllFileCopy) stores the labels in a folder; restoring
+    ' 補助機能 ▸ データの複写 (Utility → AllFileCopy) stores the labels in a folder; restoring
     ' from a folder without labels ends in AllFileCopy's own error report, not the program's end.
     <Fact>
     Public Sub DataCopyStoresLabelsAndReportsWhenNothingMatches()
@@ -88,7 +88,7 @@ Public Class WinCallTests
                End Sub)
     End Sub
 
-    ' J19: データの複写, restore, with the folder choice cancelled: the main window comes back with
+    ' データの複写, restore, with the folder choice cancelled: the main window comes back with
     ' its toolbar.
     <Fact>
     Public Sub CancelledRestoreBringsTheToolbarBack()
