@@ -1,5 +1,5 @@
 /* Stand-in for two Windows library functions that LP205V declares, loaded by Mono through the
-   <dllmap> entries in LP205V.exe.config (002_LP205V/src/App.config):
+   <dllmap> entries in LP205V.exe.config (LP205V/src/App.config):
    HtmlHelpA (hhctrl.ocx, the HTML Help viewer) and GetShortPathNameA (kernel32). */
 #include <string.h>
 
