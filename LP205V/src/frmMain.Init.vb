@@ -210,14 +210,14 @@ Partial Friend Class frmMain
 				.Visible = True
 				' The toolbar buttons are created only once. On a later call the strip already
 				' holds 6 buttons and a label, so the existing TlbBtn and TlbLbl are kept.
-				If .Items.Count < 6 Then
+				If .Items.Count < MaxTlbBtn Then
 					.ShowItemToolTips = True
 					.ImageScalingSize = New Size(24, 24)
 					.AutoSize = False
 					.Height = 30
 
-					ReDim TlbBtn(5)
-					For i = 0 To 5
+					ReDim TlbBtn(MaxTlbBtn - 1)
+					For i = 0 To MaxTlbBtn - 1
                         TlbBtn(i) = New ToolStripButton()
                         With TlbBtn(i)
                             .Tag = i
@@ -250,8 +250,8 @@ Partial Friend Class frmMain
 					If cmdSel(i) IsNot Nothing Then cmdSel(i).Dispose()
 				Next i
 			End If
-			ReDim cmdSel(3)
-			For i = 0 To 3
+			ReDim cmdSel(cmdBtnQ - 1)
+			For i = 0 To cmdBtnQ - 1
 				cmdSel(i) = New System.Windows.Forms.Button
 				With cmdSel(i)
 					RemoveHandler .Click, AddressOf cmdSel_Click

@@ -216,7 +216,7 @@ Partial Friend Class frmMain
 			MyGrad = New Gradient(Color205.ButtonGradBegin, Color205.ButtonGradEnd, 1, True)
 			' Only cmdSel(0) to cmdSel(3) exist in this layout. Buttons are 78 wide with a 1-pixel
 			' gap. For example, SelBtnQ 3 makes Lleft 237 and picTool 241 wide.
-			For i = 1 To 4
+			For i = 1 To cmdBtnQ
 				With cmdSel(i - 1)
 					If i <= SelBtnQ Then
 						.Height = CtrlHeight
@@ -250,7 +250,7 @@ Partial Friend Class frmMain
 			picTool.Visible = False
 			' Here cmdSel is replaced by up to six toolbar buttons. Each button's image is chosen
 			' by matching its index against the WorkSel numbers assigned above.
-			For i = 1 To 6
+			For i = 1 To MaxTlbBtn
 				With TlbBtn(i - 1)
 					If i <= SelBtnQ Then
 						.AutoSize = True

@@ -166,7 +166,7 @@ Partial Module mdlFM
 
             xp = 0
             VertPoint = VertPoint + thtS
-            For j = 1 To 6
+            For j = 1 To AllSelBtnQ
                 If j <= BtnQ Then
                     SetDefaultButton(.cmdFmSel2(j - 1), 0, -2, -2)
                     With .cmdFmSel2(j - 1)
