@@ -68,14 +68,13 @@ Partial Friend Class frmString
 
         ' Gradient for Button WhiteTo Gray
         GradButton = New Gradient(Color205.ButtonGradBegin, Color205.ButtonGradEnd, 1, True)
-        ' Indices 0 to 2 are hard-coded, so cmdSel needs at least three elements or this throws
-        ' IndexOutOfRangeException.
-        For I = 0 To 2
+        ' cmdSel needs SelBtnQ elements, or this throws IndexOutOfRangeException.
+        For I = 0 To SelBtnQ - 1
             SetColorFromOle(cmdSel(I), Color205.ButtonFore, Color205.ButtonBack)
             SetGradientButton(cmdSel(I), GradButton)
         Next I
-        ' cmdTextWdw needs at least two elements.
-        For I = 0 To 1
+        ' cmdTextWdw needs StrWdwBtnQ elements.
+        For I = 0 To StrWdwBtnQ - 1
             SetColorFromOle(cmdTextWdw(I), Color205.ButtonFore, Color205.ButtonBack)
             SetGradientButton(cmdTextWdw(I), GradButton)
         Next I

@@ -41,12 +41,12 @@ Partial Class frmString
                 End With
             Next i
 
-            ReDim cmdSel(2)
+            ReDim cmdSel(SelBtnQ - 1)
             cmdSel(0) = _cmdSel_0
             cmdSel(1) = _cmdSel_1
             cmdSel(2) = _cmdSel_2
 
-            For i = 0 To 2
+            For i = 0 To SelBtnQ - 1
                 With cmdSel(i)
 
                     Call SetDefaultButton(cmdSel(i), 2, -2, -2)
@@ -61,8 +61,8 @@ Partial Class frmString
                 End With
             Next i
 
-            ReDim cmdTextWdw(1)
-            For i = 0 To 1
+            ReDim cmdTextWdw(StrWdwBtnQ - 1)
+            For i = 0 To StrWdwBtnQ - 1
                 cmdTextWdw(i) = New System.Windows.Forms.Button()
 
                 Call SetDefaultButton(cmdTextWdw(i), 1, -2, -2)
@@ -110,7 +110,7 @@ Partial Class frmString
 
         [STop] = 10
         SLeft = 10
-        For i = 0 To 2
+        For i = 0 To SelBtnQ - 1
             With cmdSel(i)
                 Select Case i
                     Case WorkSelEnd
