@@ -92,14 +92,14 @@ Error_Renamed:
 			Case 1
 				' A new edit drops every redo entry above the current position.
 				FmUndoQ = FmUndoPos
-				' At 100 entries the oldest is shifted out and the top slot is reused, so the
-				' history never grows past 100.
-				If FmUndoQ >= 100 Then
-					For i = 1 To 99
+				' At MaxFmUndoQ entries the oldest is shifted out and the top slot is reused, so the
+				' history never grows past MaxFmUndoQ.
+				If FmUndoQ >= MaxFmUndoQ Then
+					For i = 1 To MaxFmUndoQ - 1
 						WkFmUndo(i - 1) = WkFmUndo(i)
 						WkPRSNUndo(i - 1) = WkPRSNUndo(i)
 					Next 
-					FmUndoQ = 100
+					FmUndoQ = MaxFmUndoQ
 				Else
 					FmUndoQ = FmUndoQ + 1
 					ReDim Preserve WkFmUndo(FmUndoQ - 1)
