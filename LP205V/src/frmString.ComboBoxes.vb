@@ -40,7 +40,7 @@ Partial Friend Class frmString
 			If GetQrFlag = True Then
 				If Val(.Text) <> 1 And Val(.Text) <> 2 Then Exit Sub
 			Else
-				If Val(.Text) < 1 Or Val(.Text) > 100 Then Exit Sub
+				If Val(.Text) < MinBarHeight Or Val(.Text) > MaxBarHeight Then Exit Sub
 			End If
 		End With
 		FldPreview()
@@ -72,8 +72,8 @@ Partial Friend Class frmString
 					.Focus()
 				End If
 			Else
-				If Val(.Text) < 1 Or Val(.Text) > 100 Then
-					DtInErr(1, MaxOcrSize)
+				If Val(.Text) < MinBarHeight Or Val(.Text) > MaxBarHeight Then
+					DtInErr(MinBarHeight, MaxBarHeight)
 					.Focus()
 				End If
 			End If
@@ -117,7 +117,7 @@ Partial Friend Class frmString
 	Private Sub cboFontSize_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboFontSize.TextChanged
 		If Not InitializedFlag Then Exit Sub
 		With cboFontSize
-			If Val(.Text) < 1 Or Val(.Text) > 1000 Then Exit Sub
+			If Val(.Text) < MinFontSize Or Val(.Text) > MaxFontSize Then Exit Sub
 		End With
 		FldPreview()
 	End Sub
@@ -140,8 +140,8 @@ Partial Friend Class frmString
 	Private Sub cboFontSize_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboFontSize.Leave
 		If EscOnFlag Then Exit Sub
 		With cboFontSize
-			If Val(.Text) < 1 Or Val(.Text) > 1000 Then
-				DtInErr(1, 1000)
+			If Val(.Text) < MinFontSize Or Val(.Text) > MaxFontSize Then
+				DtInErr(MinFontSize, MaxFontSize)
 				.Focus()
 			End If
 		End With
@@ -152,7 +152,7 @@ Partial Friend Class frmString
 	Private Sub cboFontWdRatio_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboFontWdRatio.TextChanged
 		If Not InitializedFlag Then Exit Sub
 		With cboFontWdRatio
-			If Val(.Text) < 0.1 Or Val(.Text) > 5 Then Exit Sub
+			If Val(.Text) < MinFontWdRatio Or Val(.Text) > MaxFontWdRatio Then Exit Sub
 		End With
 		FldPreview()
 	End Sub
@@ -165,8 +165,8 @@ Partial Friend Class frmString
 			' The literal 自動 entry bypasses the range check. Any other text must lie between 0.1
 			' and 5.
 			If RTrim(.Text) <> "自動" Then
-				If Val(.Text) < 0.1 Or Val(.Text) > 5 Then
-					DtInErr(0.1, 5)
+				If Val(.Text) < MinFontWdRatio Or Val(.Text) > MaxFontWdRatio Then
+					DtInErr(MinFontWdRatio, MaxFontWdRatio)
 					.Focus()
 				End If
 			End If

@@ -446,8 +446,8 @@ Partial Class frmString
                         .Left = SLeft
 
                         ' A negative line spacing is allowed, down to -20 mm.
-                        .Minimum = -20
-                        .Maximum = 50
+                        .Minimum = MinLfInt
+                        .Maximum = MaxLfInt
                         .Increment = 0.2D
                         .DecimalPlaces = 1
                         .Visible = True
@@ -517,8 +517,8 @@ Partial Class frmString
                     SetDefaultComboBox(cboFontWdRatio, 0, 0, -2, -2)
 
                     With udFontPitch
-                        .Minimum = -20
-                        .Maximum = 50
+                        .Minimum = MinFontPitch
+                        .Maximum = MaxFontPitch
                         .Increment = 0.1D
                         .DecimalPlaces = 1
                     End With
@@ -632,15 +632,15 @@ Partial Class frmString
                     .Left = fraBC.Left
 
                     With udOcrWidth
-                        .Minimum = 0
-                        .Maximum = 100
+                        .Minimum = MinOcrSize
+                        .Maximum = MaxOcrSize
                         .Increment = 0.1D
                         .DecimalPlaces = 1
                     End With
 
                     With udOcrHeight
-                        .Minimum = 0
-                        .Maximum = 100
+                        .Minimum = MinOcrSize
+                        .Maximum = MaxOcrSize
                         .Increment = 0.1D
                         .DecimalPlaces = 1
                     End With
