@@ -427,7 +427,7 @@ Partial Friend Class frmMain
                                 End If
                             Else
                                 ' 0 is passed to PutFmDt for a new entry; the overwrite path in
-                                ' Case 19 passes the current number.
+                                ' Case WorkSelLblStat passes the current number.
                                 PrdtRegNm = 0
                                 Rslt = PutFmDt(PrdtRegNm, FmFile, FMDV, FMID, Fmbfr, SortMod)
                                 If Rslt = 0 Then
@@ -440,7 +440,7 @@ Partial Friend Class frmMain
                     Case Else
 
                 End Select
-            Case 19
+            Case WorkSelLblStat
                 Rslt = LabelStatRgst(FMID, Fmbfr, 0)
                 If Rslt >= 0 Then
                     ' Set before writing so a failed write leaves the edits flagged unsaved.
@@ -482,7 +482,7 @@ Partial Friend Class frmMain
                     End If
                     PrDtMainSet(FMDV, RegName, PRSN) 'ﾊﾟﾗﾒｰﾀメイン画面設定
                 End If
-            Case 20 'データ登録時デフォルト設定
+            Case WorkSelSet 'データ登録時デフォルト設定
                 RegSetData()
                 PrDtMainSet(FMDV, "", PRSN) 'ﾊﾟﾗﾒｰﾀメイン画面設定
             Case Else

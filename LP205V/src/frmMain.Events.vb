@@ -335,14 +335,14 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub cmdSet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        WorkSelF = 20
+        WorkSelF = WorkSelSet
         WorkSelPrcs()
 
     End Sub
 
 
     Private Sub cmdStat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStat.Click
-        WorkSelF = 19
+        WorkSelF = WorkSelLblStat
         WorkSelPrcs()
     End Sub
 

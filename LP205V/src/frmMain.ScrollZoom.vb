@@ -267,7 +267,7 @@ ERROR_HANDLER:
     End Sub
 
     Private Sub cmdSbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSbr.Click
-        WorkSelF = 20
+        WorkSelF = WorkSelSet
         Me.WorkSelPrcs()
     End Sub
 
