@@ -135,14 +135,7 @@ Module Gradient205
 
 
     Public Sub SetGradientButton(ByRef Btn As Button, ByVal GD As Gradient)
-        Dim bmap As New Bitmap(Btn.Width, Btn.Height)
-        Dim g As Graphics = Graphics.FromImage(bmap)
-
-        GradientSub(g, GD)
-        g.Dispose()
-        Dim oldImage As Image = Btn.BackgroundImage
-        Btn.BackgroundImage = bmap
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+        SetGradientControl(Btn, GD)
 
         With Btn
             ' Buttons of every flat style keep the two gradient colours in FlatAppearance, and the
