@@ -177,8 +177,9 @@ LabelEnd:
             '表示中の処理
             frmMain.lblFldQ.Text = StrConv(CStr(LP205V.mdlFM.WkFm.fldQ), VbStrConv.Wide)
 
-            If WkFm.FldDt(WkFldNm - 1).Atrbt = 2 Then
-                ' The field moves to the top only when auto-trim (2) is newly chosen: either the
+            If FmFldRgst > 0 AndAlso WkFm.FldDt(WkFldNm - 1).Atrbt = 2 Then
+                ' The field moves to the top only when it was kept (a deleted field's slot holds
+                ' the next field, and 0 is returned) and auto-trim (2) is newly chosen: either the
                 ' field is new, or the snapshot held another value. Auto-trim with no-print is
                 ' stored as 12, so it never moves.
                 If NewF Or (Not NewF And FmDvCopy.FldDt(WkFldNm - 1).Atrbt <> 2) Then

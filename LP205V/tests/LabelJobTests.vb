@@ -133,8 +133,8 @@ Public Class LabelJobTests
                End Sub)
     End Sub
 
-    ' A right click adds a text field, a double click changes it, 削除 deletes it; at the field
-    ' limit a new one is refused.
+    ' A right click adds a text field, a double click changes it, 削除 deletes it (the field
+    ' after it keeps its place, even a background one); at the field limit a new one is refused.
     <Fact>
     Public Sub FieldAddChangeDeleteAndTheLimit()
         Ui.Run(Sub()
@@ -157,8 +157,10 @@ Public Class LabelJobTests
                    Assert.Equal("2 NEW", Work().fldQ & " " & PRSN.PrDt(1))
                    Raise(pic, "MouseDown", Mouse(MouseButtons.Left, 2, DspFld(1).X + 2, DspFld(1).Y + 2))
                    Assert.Equal("2 CHG", Work().fldQ & " " & PRSN.PrDt(1))
+                   FMDV.fldQ = 3 : FMDV.FldDt(2) = FMDV.FldDt(0) : FMDV.FldDt(2).Atrbt = 2 : PRSN.PrDt(2) = "BG"
+                   ChangeFmPr2(FMDV, PRSN)
                    Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, DspFld(1).X + 2, DspFld(1).Y + 2))
-                   Assert.Equal(1, Work().fldQ)
+                   Assert.Equal("2 A BG", Work().fldQ & " " & PRSN.PrDt(0) & " " & PRSN.PrDt(1))
                    FMDV.fldQ = MaxFldQ
                    ChangeFmPr2(FMDV, PRSN)
                    Raise(pic, "MouseDown", Mouse(MouseButtons.Right, 1, 300, 150))
