@@ -669,9 +669,9 @@ LabelError:
                 Else
                     'チェックをON
                     .chkKpRatio.Checked = True
-                    ' Height over width, both in tenths: 300 and 200 give 1.5. Zero means no ratio
-                    ' is kept.
-                    KeepImgRatio = DP.ImgHeight / DP.ImgWidth 'コントロールでは/100
+                    ' Height over width, both in tenths: 300 and 200 give 1.5. A zero width (a new
+                    ' image) gives zero, which means no ratio is kept.
+                    If DP.ImgWidth = 0 Then KeepImgRatio = 0.0! Else KeepImgRatio = DP.ImgHeight / DP.ImgWidth 'コントロールでは/100
                 End If
 
                 NoImgRatioF = True   '連動を避けるため
