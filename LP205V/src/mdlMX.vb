@@ -156,7 +156,8 @@ Module mdlMX
                 f = MxRead(MX.FileName, MX.ItemQ, MX.DataQ, data)
             End If
             .Cursor = Cursors.Default
-            If f < 0 Then
+            ' MxRead returns 1 and MxReadAdrs -1 when the file cannot be read.
+            If f <> 0 Then
                 MxRgst = -1
                 Exit Function
             End If
@@ -205,6 +206,8 @@ Module mdlMX
                                 End If
                             Else
                                 f = MxWrite(MX.FileName, MX.ItemQ, MX.DataQ, data)
+                                ' MxWrite returns 1 for a failed save, MxWriteAdrs -1.
+                                If f > 0 Then f = -1
                             End If
                             .Cursor = Cursors.Default
                             If Not EndF Then

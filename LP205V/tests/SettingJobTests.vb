@@ -112,7 +112,8 @@ Public Class SettingJobTests
     End Sub
 
     ' With no VarName.lp the table opens empty; rows are added, a duplicate name is refused,
-    ' a "***" row is dropped, and VarName.lp is written sorted by name.
+    ' a "***" row is dropped, and VarName.lp is written sorted by name. While another program
+    ' holds the file, a save is reported failed and the table is not opened.
     <Fact>
     Public Sub VarNameTableOpensEmptyRefusesDuplicatesAndSavesSorted()
         Ui.Run(Sub()
@@ -137,6 +138,20 @@ Public Class SettingJobTests
                    Dim d(,) As String = Nothing
                    MxRead(VarNameFile, n, q, d)
                    Assert.Equal({"A", "a", "B", "b"}, {d(0, 0), d(1, 0), d(0, 1), d(1, 1)})
+                   Dim hold As FileStream = Nothing
+                   WhenShown(Forms.frmMX, Sub()
+                                              g = Forms.frmMX.Dgrid
+                                              g.CurrentCell = g(2, 0)
+                                              g.BeginEdit(True)
+                                              g.EditingControl.Text = "c"
+                                              g.EndEdit()
+                                              hold = New FileStream(VarNameFile, FileMode.Open, FileAccess.Read, FileShare.None)
+                                              Forms.frmMX.cmdMxSel(0).PerformClick()
+                                          End Sub)
+                   Assert.Equal(CShort(-2), MxRgst(VarNameFile, 2, False))
+                   Ui.Answer("中　止")
+                   Assert.Equal(CShort(-1), MxRgst(VarNameFile, 2, False))
+                   hold.Dispose()
                End Sub)
     End Sub
 End Class
