@@ -1282,9 +1282,8 @@ FileClose1:
                     If Dt2 = Atype(i) Then dt = Format(i, "") 'Change text to Code
                 Next
             Else
-                ' The comparison is between strings, and Val turns the matched text into the
-                ' mark index.
-                If Dt2 >= "0" And Dt2 <= Format(5, "") Then dt = Atype(Val(Dt2))
+                ' Only one digit from "0" to "5" is a code; Val turns it into the mark index.
+                If Len(Dt2) = 1 AndAlso Dt2 >= "0" And Dt2 <= Format(5, "") Then dt = Atype(Val(Dt2))
             End If
         ElseIf ItNm = 6 Then                                    'default
             Dim r As Short

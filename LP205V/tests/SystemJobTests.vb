@@ -32,20 +32,20 @@ Public Class SystemJobTests
 
     ' A CSV of more rows than the book holds opens cut to 1000 rows (the last one blank),
     ' with the marks as codes; the first row is deleted and the rest saved back as CSV, without
-    ' the blank row at the end.
+    ' the blank row at the end. A 様 that is no code ("12") is kept as it is.
     <Fact>
     Public Sub AddressBookOpensDeletesAndSavesCsv()
         Ui.Run(Sub()
                    StartIn("adrs")
                    IT.AdrsPathName = DataPath & "adrs.csv"
                    File.WriteAllText(IT.AdrsPathName, "山田,様,,,,100-0001,東京" & vbCrLf & "鈴木,ちゃん,部長,,,100-0002,大阪" & vbCrLf &
-                                     String.Join(vbCrLf, Enumerable.Range(3, 997).Select(Function(i) "x" & i)) & vbCrLf & vbCrLf & "x1001", SJIS)
+                                     String.Join(vbCrLf, Enumerable.Range(3, 997).Select(Function(i) "x" & i & ",12")) & vbCrLf & vbCrLf & "x1001", SJIS)
                    Ui.Answer("削　除", "は  い", "登　録", "Save")
                    AdrsRgst()
                    Dim back = File.ReadAllLines(IT.AdrsPathName, SJIS)
                    Assert.Equal(998, back.Length)
                    Assert.Equal("鈴木,ちゃん,部長,,,1000002,大阪,,,,,", back(0))
-                   Assert.Equal("x999,,,,,,,,,,,", back(997))
+                   Assert.Equal("x999,12,,,,,,,,,,", back(997))
                End Sub)
     End Sub
 
