@@ -304,17 +304,18 @@ Module mdlMX
         '
         Dim s2 As Short
         Dim i As Short
-        Dim Item2 As Short
         Dim f As Short
         Dim fm As Form = frmMX
 
         MxWorkF = 1                                             '選択一覧表
         LblGrpF = True
         MxType = Dtype
-        MxDefine(MxFile)
+        MX.FileName = MxFile
         fm.Cursor = Cursors.WaitCursor
-        f = MxRead(MX.FileName, Item2, MX.DataQ, data)
+        f = MxRead(MX.FileName, MX.ItemQ, MX.DataQ, data)
         fm.Cursor = Cursors.Default
+        ' After the read, as in MxRgst: the definition is sized from the item count read.
+        MxDefine(MxFile)
         If f <> 0 Then
             MxSlct = -1     'error
             Exit Function
@@ -329,7 +330,7 @@ Module mdlMX
             Else
                 If MX.DataQ > MX.MaxDataQ Then
                     MX.DataQ = MX.MaxDataQ
-                    ReDim Preserve data(MX.ItemQ, MX.DataQ)
+                    ReDim Preserve data(MX.ItemQ - 1, MX.DataQ - 1)
                 End If
             End If
             MxInit()                                           'Bottun設定
@@ -341,18 +342,19 @@ Module mdlMX
             If MxCancelF Then                                    'ｷｬﾝｾﾙなら選択なし
                 MxSlct = 0
             Else
+                s2 = .Dgrid.GetDataY(.Dgrid.CurrentCell.RowIndex)    '選択行
 Next1:
                 If LblGrpF Then                                 'mxLabel印刷
                     ' dt is filled from index 1, so dt(0) stays empty. When LblGrpF is still
                     ' set, only the first item is returned.
                     ReDim dt(1)
                     For i = 1 To 1
-                        dt(i) = data(i, s2)
+                        dt(i) = data(i - 1, s2 - 1)
                     Next
                 Else
                     ReDim dt(MX.ItemQ)
                     For i = 1 To MX.ItemQ
-                        dt(i) = data(i, s2)
+                        dt(i) = data(i - 1, s2 - 1)
                     Next
                 End If
                 MxSlct = s2 '選択行の返送
@@ -375,6 +377,7 @@ Next1:
 
         MxType = Dtype
         MxDefine(MxFile)
+        MX.FileName = MxFile
         frmMX.Cursor = Cursors.WaitCursor
         f = MxRead(MX.FileName, MX.ItemQ, MX.DataQ, data)
         frmMX.Cursor = Cursors.Default
@@ -389,11 +392,11 @@ Next1:
         End If
         If MX.DataQ > MX.MaxDataQ Then
             MX.DataQ = MX.MaxDataQ
-            ReDim Preserve data(MX.ItemQ, MX.DataQ)
+            ReDim Preserve data(MX.ItemQ - 1, MX.DataQ - 1)
         End If
         ReDim dt(MX.ItemQ - 1)
         For i = 1 To MX.ItemQ
-            dt(i - 1) = data(i, Nm - 1)
+            dt(i - 1) = data(i - 1, Nm - 1)
         Next
         MxGet = 0 'ＯＫ
     End Function
