@@ -514,6 +514,12 @@ Next1:
         '
         Dim i As Short
         With frmMX
+            ' The buttons of an earlier call are taken out of fraTool first.
+            If .cmdMxSel IsNot Nothing Then
+                For i = 0 To UBound(.cmdMxSel)
+                    .cmdMxSel(i).Dispose()
+                Next
+            End If
             ReDim .cmdMxSel(SelBtnQ - 1)         '登録項目、移動、までとキャンセル
             ' The last button is always the cancel button.
             .MxSelCancelNm = SelBtnQ - 1
