@@ -988,13 +988,13 @@ Next1:
 
     ''' <summary>
     ''' Looks only at the cell below in the same column. Returns 1 when it is blank, 2 when it
-    ''' holds data (a gap inside the list), and 0 when y is past the last data row.
+    ''' holds data (a gap inside the list), and 0 when y is the last data row or past it.
     ''' </summary>
     Private Function CheckSpace(ByVal x As Integer, ByVal y As Integer) As Short
         ' 項目の途中にブランクがある場合（ブランクを押したとき）、
         ' それ以前の行が全てブランクなら OK
         With frmMX.Dgrid
-            If y <= .DataCount Then
+            If y < .DataCount Then
                 If RTrim(CStr(.Item(.GetColNm(x), .GetRowNm(y + 1)).Value)) = "" Then
                     CheckSpace = 1
                     Exit Function
