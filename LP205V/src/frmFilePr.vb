@@ -116,6 +116,8 @@ Friend Class frmFilePr
                     .TextAlign = System.Windows.Forms.HorizontalAlignment.Center
                     .Increment = 1
                     .Minimum = 1
+                    .Maximum = 30000
+                    .Value = StrtPos                    '範囲の設定後
                     .TabIndex = Q
                     Q = Q + 1
                 End With

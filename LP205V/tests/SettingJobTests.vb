@@ -15,6 +15,7 @@ Public Class SettingJobTests
     End Sub
 
     ' Each Shift-JIS row fills the "CSV 2+1" field and prints; a file too short is reported.
+    ' With layout printing the start position chosen, past 100 too, is offered the next time.
     <Fact>
     Public Sub FilePrintFillsCsvFieldRowByRowUntilTheFileRunsOut()
         Ui.Run(Sub()
@@ -38,6 +39,21 @@ Public Class SettingJobTests
                    Assert.Equal(CShort(-1), FilePrint(FMDV, PRSN, False))
                    Assert.Equal("0 鈴木", PRSN.RealDt(0))      'demo mode: the first character is "0"
                    Assert.Equal(q + 4, IT.AllPrintQ)
+                   FMDV.LblXq = 11 : FMDV.LblYq = 10
+                   Dim shown As Decimal
+                   WhenShown(Forms.frmFilePr, Sub()
+                                                  Forms.frmFilePr.udPos.Value = 100
+                                                  Forms.frmFilePr.udPos.UpButton()
+                                                  Forms.frmFilePr.cmdStart.PerformClick()
+                                              End Sub)
+                   Ui.Answer("OK")
+                   Assert.Equal(CShort(-1), FilePrint(FMDV, PRSN, False))
+                   WhenShown(Forms.frmFilePr, Sub()
+                                                  shown = Forms.frmFilePr.udPos.Value
+                                                  Forms.frmFilePr.cmdCancel.PerformClick()
+                                              End Sub)
+                   Assert.Equal(CShort(-2), FilePrint(FMDV, PRSN, False))
+                   Assert.Equal(101D, shown)
                End Sub)
     End Sub
 
