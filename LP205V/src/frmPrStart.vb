@@ -117,6 +117,7 @@ Friend Class frmPrStart
 				.Width = 80
 				.Top = lblPos.Top - 3
 				.Left = lblPos.Left + 120
+				.Maximum = 30000
 				.Value = StrtPos
 			End With
 			MinYSize = fraPos.Top + fraPos.Height

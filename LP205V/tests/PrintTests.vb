@@ -150,7 +150,8 @@ Public Class PrintTests
         Return IO.Directory.GetFiles(dir).OrderBy(Function(f) f).Select(Function(f) File.ReadAllBytes(f)).ToArray()
     End Function
 
-    ' Also the barcode label printed: its JAN and QR code reach the PDF as pictures.
+    ' Also the barcode label printed: its JAN and QR code reach the PDF as pictures. On a sheet of
+    ' 110 labels the print dialog takes a start position past 100.
     <Fact>
     Public Sub SheetPrintOfTwoLabelsIsOnePdfPage()
         Ui.Run(Sub()
@@ -166,6 +167,19 @@ Public Class PrintTests
                    Assert.Equal(1, Regex.Matches(s, "/Type\s*/Page(?!s)").Count)
                    ' The JAN and the QR code, one picture each for both labels (the small image goes inline).
                    Assert.Equal(2, Regex.Matches(s, "/Subtype\s*/Image").Count)
+                   fm.LblXq = 11 : fm.LblYq = 10
+                   Dim t As New Timer With {.Interval = 100}, shown As Decimal
+                   AddHandler t.Tick, Sub()
+                                          If Not Forms.frmPrStart.Visible Then Exit Sub
+                                          t.Stop()
+                                          Forms.frmPrStart.udPos.Value = 100
+                                          Forms.frmPrStart.udPos.UpButton()
+                                          shown = Forms.frmPrStart.udPos.Value
+                                          Forms.frmPrStart.cmdCancel.PerformClick()
+                                      End Sub
+                   t.Start()
+                   SnglPrint(fm, pr, snF)
+                   Assert.Equal(101D, shown)
                End Sub)
     End Sub
 
