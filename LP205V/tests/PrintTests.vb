@@ -168,16 +168,14 @@ Public Class PrintTests
                    ' The JAN and the QR code, one picture each for both labels (the small image goes inline).
                    Assert.Equal(2, Regex.Matches(s, "/Subtype\s*/Image").Count)
                    fm.LblXq = 11 : fm.LblYq = 10
-                   Dim t As New Timer With {.Interval = 100}, shown As Decimal
-                   AddHandler t.Tick, Sub()
-                                          If Not Forms.frmPrStart.Visible Then Exit Sub
-                                          t.Stop()
-                                          Forms.frmPrStart.udPos.Value = 100
-                                          Forms.frmPrStart.udPos.UpButton()
-                                          shown = Forms.frmPrStart.udPos.Value
-                                          Forms.frmPrStart.cmdCancel.PerformClick()
-                                      End Sub
-                   t.Start()
+                   Dim shown As Decimal
+                   WhenShown(Function() Forms.frmPrStart,
+                             Sub(f)
+                                 Forms.frmPrStart.udPos.Value = 100
+                                 Forms.frmPrStart.udPos.UpButton()
+                                 shown = Forms.frmPrStart.udPos.Value
+                                 Forms.frmPrStart.cmdCancel.PerformClick()
+                             End Sub)
                    SnglPrint(fm, pr, snF)
                    Assert.Equal(101D, shown)
                End Sub)

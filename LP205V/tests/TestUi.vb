@@ -86,6 +86,18 @@ Friend Module Ui
         Return Nothing
     End Function
 
+    ' Runs act once the form that find gives is up (a dialog the code under test opens).
+    Public Sub WhenShown(ByVal find As Func(Of Form), ByVal act As Action(Of Form))
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = find()
+                               If f Is Nothing OrElse Not f.Visible Then Exit Sub
+                               t.Stop()
+                               act(f)
+                           End Sub
+        t.Start()
+    End Sub
+
     ' Clicks the item of the main window's menu bar that has this text.
     Public Sub Menu(ByVal text As String)
         Forms.frmMain.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)).Single(Function(m) m.Text = text).PerformClick()

@@ -3,18 +3,6 @@ Imports System.Linq
 
 ' The calls that reach Windows pieces: the help viewer, GetShortPathNameA and the scripting file object.
 Public Class WinCallTests
-    ' Runs act once the form that find gives is up (a dialog the code under test opens).
-    Private Shared Sub WhenShown(ByVal find As Func(Of Form), ByVal act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = find()
-                               If f Is Nothing OrElse Not f.Visible Then Exit Sub
-                               t.Stop()
-                               act(f)
-                           End Sub
-        t.Start()
-    End Sub
-
     ' Chooses the folder name under the home folder in the next folder dialog and presses OK.
     Private Shared Sub PickFolder(ByVal name As String)
         WhenShown(Function() Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.Controls.OfType(Of TreeView).Any()),
